@@ -1,0 +1,81 @@
+using Microsoft.VisualBasic.CompilerServices;
+using System;
+using System.Data;
+using System.Data.OleDb;
+
+namespace MDB2XML
+{
+	public class MDB2XML
+	{
+		public enum Provider_Type
+		{
+			/// <summary>
+			/// Both members have the value 0, so they compare equal.
+			/// </summary>
+			Microsoft_ACE_OLEDB_12 = 0,
+			Microsoft_Jet_OLEDB_4 = 0
+		}
+
+		public static bool Generate(string QueryString, string MDBSource, string XMLDestination, Provider_Type pProvider)
+		{
+			try
+			{
+				string text = null;
+				DataSet dataSet = null;
+				// Because both enum members are 0, this branch is taken for either value and the
+				// Jet 4.0 string is always built.
+				if (pProvider == Provider_Type.Microsoft_ACE_OLEDB_12)
+				{
+					text = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + MDBSource + ";Persist Security Info=False";
+				}
+				else
+				{
+					text = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + MDBSource + ";Persist Security Info=False";
+				}
+				dataSet = OLEDBQueryDataSet(text, QueryString);
+				if (dataSet == null)
+				{
+					return false;
+				}
+				// A query that returns no result set leaves no tables, and no file is written.
+				if (dataSet.Tables.Count == 0)
+				{
+					return false;
+				}
+				// The schema is written with the data so the XML can be reloaded with its column
+				// types.
+				dataSet.WriteXml(XMLDestination, XmlWriteMode.WriteSchema);
+				return true;
+			}
+			catch (Exception ex)
+			{
+				ProjectData.SetProjectError(ex);
+				ProjectData.ClearProjectError();
+			}
+			return false;
+		}
+
+		public static DataSet OLEDBQueryDataSet(string ConnectionString, string SQLQuery)
+		{
+			try
+			{
+				OleDbConnection oleDbConnection = new OleDbConnection(ConnectionString);
+				OleDbCommand oleDbCommand = new OleDbCommand(SQLQuery, oleDbConnection);
+				OleDbDataAdapter oleDbDataAdapter = new OleDbDataAdapter();
+				oleDbDataAdapter.SelectCommand = oleDbCommand;
+				oleDbConnection.Open();
+				DataSet dataSet = new DataSet();
+				oleDbDataAdapter.Fill(dataSet);
+				oleDbConnection.Close();
+				return dataSet;
+			}
+			catch (Exception ex)
+			{
+				ProjectData.SetProjectError(ex);
+				ProjectData.ClearProjectError();
+			}
+			// Null signals any failure to open or fill; the caller treats it as false.
+			return null;
+		}
+	}
+}

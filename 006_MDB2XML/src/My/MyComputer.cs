@@ -1,0 +1,18 @@
+using Microsoft.VisualBasic.Devices;
+using System.CodeDom.Compiler;
+using System.ComponentModel;
+using System.Diagnostics;
+
+namespace MDB2XML.My
+{
+	[EditorBrowsable(EditorBrowsableState.Never)]
+	[GeneratedCode("MyTemplate", "8.0.0.0")]
+	internal class MyComputer : Computer
+	{
+		[DebuggerHidden]
+		[EditorBrowsable(EditorBrowsableState.Never)]
+		public MyComputer()
+		{
+		}
+	}
+}
