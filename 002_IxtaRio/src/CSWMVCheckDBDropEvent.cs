@@ -1,0 +1,10 @@
+namespace IxtaRio
+{
+    /// <summary>
+    /// Database drop check event, as created from CSWMVCheckDBDropEventClass. The IID of its default
+    /// interface is not known here, so it is not a ComImport type
+    /// </summary>
+    public interface CSWMVCheckDBDropEvent : global::IxtaRio.ISWMVDBDropEvent
+    {
+    }
+}

@@ -1,0 +1,10 @@
+namespace IxtaRio
+{
+    /// <summary>
+    /// OLE drop check event, as created from CSWMVCheckOLEDropEventClass. The IID of its default
+    /// interface is not known here, so it is not a ComImport type
+    /// </summary>
+    public interface CSWMVCheckOLEDropEvent : global::IxtaRio.ISWMVOLEDropEvent
+    {
+    }
+}
