@@ -76,6 +76,7 @@ namespace TelvaBex
     {
         [DispId(4), MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void GlClear();
+        public virtual extern object ViewPort { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Struct)] get; }
     }
 
     [ComImport, TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None), Guid("355BB17B-BC3B-47AE-BE06-6F69CB5978E7")]

@@ -225,6 +225,15 @@ namespace TelvaBex
 		public virtual extern void InitWithPoint([MarshalAs(UnmanagedType.Interface)] ELVENOPoint pt);
 		[DispId(23)]
 		public virtual extern void TransformInverse([MarshalAs(UnmanagedType.Struct)] object XForm);
+		public virtual extern double xmin { get; }
+		public virtual extern double xmax { get; }
+		public virtual extern double ymin { get; }
+		public virtual extern double ymax { get; }
+		public virtual extern double zmin { get; }
+		public virtual extern double zmax { get; }
+		public virtual extern double Largeur { get; }
+		public virtual extern double Hauteur { get; }
+		public virtual extern double Profondeur { get; }
 	}
 	/// <summary> La classe <see cref="ELVENOBrutEMClass"/> implémente l'interface <see cref="IEFIBrutEM"/>.</summary>
 	[ComImport, Guid("F24CF000-1A81-4EAC-A7C7-7BD05EADEE42"), TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("TelvaBex._IEFIBrutEMEvents\0\0")]

@@ -1,0 +1,12 @@
+namespace TelvaBex
+{
+	using System;
+	using System.Runtime.InteropServices;
+
+	[ComImport]
+	[Guid("33E97CF1-10D1-446D-9D37-25634D0A0483")]
+	[CoClass(typeof(EFIGLMeshAttributClass))]
+	public interface EFIGLMeshAttribut : IEFIGLMeshAttribut
+	{
+	}
+}

@@ -1,0 +1,10 @@
+namespace TelvaBex
+{
+	using System;
+	using System.Runtime.InteropServices;
+
+	[CoClass(typeof(ELVENOAttSWSelAreteClass))]
+	public interface ELVENOAttSWSelArete : IEFIAttSWSelArete
+	{
+	}
+}

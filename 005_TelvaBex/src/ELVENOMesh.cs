@@ -1,0 +1,9 @@
+namespace TelvaBex
+{
+	using System;
+	using System.Runtime.InteropServices;
+
+	public interface ELVENOMesh : IEFIMesh
+	{
+	}
+}

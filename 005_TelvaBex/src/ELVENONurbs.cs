@@ -1,0 +1,10 @@
+namespace TelvaBex
+{
+	using System;
+	using System.Runtime.InteropServices;
+
+	[CoClass(typeof(ELVENONurbsClass))]
+	public interface ELVENONurbs : IEFINurbs
+	{
+	}
+}
