@@ -324,7 +324,7 @@ Public Class GroupPanel : Inherits Panel
     Private m_ImageMouseOn As Image = Nothing
     Private m_ImageMouseDown As Image = Nothing
 
-    <DefaultValue(Nothing)>
+    <DefaultValue(CObj(Nothing))>
     Public Property Image() As Image
         Get
             Return m_Image
@@ -341,7 +341,7 @@ Public Class GroupPanel : Inherits Panel
     End Property
 
     <Browsable(False)>
-    <DefaultValue(Nothing)>
+    <DefaultValue(CObj(Nothing))>
     Public Property ImageMouseOn() As Image
         Get
             Return m_ImageMouseOn
@@ -359,7 +359,7 @@ Public Class GroupPanel : Inherits Panel
     End Property
 
     <Browsable(False)>
-    <DefaultValue(Nothing)>
+    <DefaultValue(CObj(Nothing))>
     Public Property ImageMouseDown() As Image
         Get
             Return m_ImageMouseDown
@@ -386,7 +386,7 @@ Public Class GroupPanel : Inherits Panel
     Private m_ActionImageMouseOn As Image = Nothing
     Private m_ActionImageMouseDown As Image = Nothing
 
-    <DefaultValue(Nothing)>
+    <DefaultValue(CObj(Nothing))>
     Public Property ActionImage() As Image
         Get
             Return m_ActionImage
@@ -401,7 +401,7 @@ Public Class GroupPanel : Inherits Panel
     End Property
 
     <Browsable(False)>
-    <DefaultValue(Nothing)>
+    <DefaultValue(CObj(Nothing))>
     Public Property ActionImageMouseOn() As Image
         Get
             Return m_ActionImageMouseOn
@@ -419,7 +419,7 @@ Public Class GroupPanel : Inherits Panel
     End Property
 
     <Browsable(False)>
-    <DefaultValue(Nothing)>
+    <DefaultValue(CObj(Nothing))>
     Public Property ActionImageMouseDown() As Image
         Get
             Return m_ActionImageMouseDown

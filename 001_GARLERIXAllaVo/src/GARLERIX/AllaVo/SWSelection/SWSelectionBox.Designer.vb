@@ -1,4 +1,4 @@
-Namespace GARLERIX.AllaVo.SWSelection
+Namespace SWSelection
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class SWSelectionBox
     Inherits System.Windows.Forms.UserControl

@@ -1,4 +1,4 @@
-Namespace GARLERIX.AllaVo.SWSelection
+Namespace SWSelection
 ''' <summary>
 ''' Its list box, context menu and panels come from InitializeComponent.
 ''' </summary>
