@@ -1,6 +1,10 @@
 Imports GARLERIX.SWOOD.Interop.API
 
 Module Main
+  Sub Main()
+    ExportMaterials()
+  End Sub
+
   Sub ExportMaterials()
     Try
       Dim path As String = "Z:\temp\Material.XML"
