@@ -3,6 +3,7 @@ namespace TelvaBex
 	using System;
 	using System.Runtime.InteropServices;
 
+	[CoClass(typeof(EFIPLineClass))]
 	public interface EFIPLine
 	{
 		/// <summary>

@@ -3,6 +3,7 @@ namespace TelvaBex
 	using System;
 	using System.Runtime.InteropServices;
 
+	[CoClass(typeof(ELVENOArreteClass))]
 	public interface ELVENOArrete
 	{
 		void setDepart(double X, double Y, double Z);
