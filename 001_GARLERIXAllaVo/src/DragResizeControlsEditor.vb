@@ -36,7 +36,7 @@ Partial Public Class DragResizeControlsEditor
       ' TargetControls.
       Me.flpControls.Controls.Clear()
       ' If TargetControls is Nothing, the exception is caught and the panel stays empty.
-      For Each item As KeyValuePair(Of String, Boolean) In Me.TargetControls
+      For Each item As KeyValuePair(Of String, Boolean) In Me.TargetControls.ToList()
         Dim checkbox As New CheckBox()
         checkbox.Name = item.Key
         checkbox.Text = item.Key

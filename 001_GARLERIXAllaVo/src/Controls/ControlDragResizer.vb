@@ -94,7 +94,7 @@ Public Class ControlDragResizer
                     If _targetControls.ContainsKey(control.Name) Then
                         isTargeted = _targetControls(control.Name)
                     End If
-                    _targetControls.Add(control.Name, isTargeted)
+                    _targetControls(control.Name) = isTargeted
                 Next
             Catch ex As Exception
                 'do nothing
@@ -187,9 +187,6 @@ Public Class ControlDragResizer
 
     Public Sub UpdateContainer()
         Try
-            _targetControls.Clear()
-            ' Clear runs before the designer lookup, so the list is emptied even when Site is
-            ' Nothing and the lookup throws.
             Dim service As IDesignerHost = DirectCast(Site.GetService(GetType(IDesignerHost)), IDesignerHost)
             If service Is Nothing Then
                 Return
