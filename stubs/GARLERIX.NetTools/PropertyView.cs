@@ -35,7 +35,7 @@ namespace GARLERIX.NetTools
     }
 
     /// <summary>The value cell of a property-view row; its Value is the PropertyViewVariable itself.</summary>
-    public class PropertyViewValueCell : DataGridViewTextBoxCell
+    public class PropertyViewValueCell : DataGridViewCell
     {
         protected override object GetFormattedValue(object value, int rowIndex, ref DataGridViewCellStyle cellStyle,
             System.ComponentModel.TypeConverter valueTypeConverter, System.ComponentModel.TypeConverter formattedValueTypeConverter,

@@ -179,6 +179,7 @@ Public Class SceneSelectionCtrl
         lbSelection.Items.Add(Itm)
     End Sub
     Public Sub AddItem(ByVal item As SceneSelectionItem, Optional ByVal status As ItemStatus_e = ItemStatus_e.Ok)
+        item.Status = status
         lbSelection.Items.Add(item)
     End Sub
 
