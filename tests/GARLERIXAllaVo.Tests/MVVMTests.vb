@@ -62,4 +62,28 @@ Public Class MVVMTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ViewModelValidate_ChecksTheModelAgainUnlessCancelled()
+        Using form As New Form(), view As New PersonView()
+            form.Controls.Add(view)
+            form.Show()
+            Dim vm = view.ViewModel
+            Assert.Equal("Name", vm.Validate().Keys.Single())
+
+            ' Once fixed, the model validates clean and the icons go.
+            view.NameBox.Text = "Ann"
+            Assert.Empty(vm.Validate())
+            Assert.Equal("", vm.Error)
+            Assert.False(view.Controls.Cast(Of Control).Any(Function(c) c.Visible AndAlso c IsNot view.NameBox AndAlso c IsNot view.AgeBox))
+
+            ' A cancelling Validating handler keeps the messages and raises no Validated.
+            Dim validated = 0
+            AddHandler vm.Validating, Sub(s, e) e.Cancel = True
+            AddHandler vm.Validated, Sub(s, e) validated += 1
+            view.NameBox.Text = ""
+            Assert.Empty(vm.Validate())
+            Assert.Equal(0, validated)
+        End Using
+    End Sub
+
 End Class

@@ -128,6 +128,7 @@ Public MustInherit Class ViewModel
                     End Sub
                 )
             End If
+            Me.IsValidating = False
         End If
         ' Rebuilt even when cancelled or skipped, from whatever Messages holds. It is an empty
         ' string when there are no messages.
