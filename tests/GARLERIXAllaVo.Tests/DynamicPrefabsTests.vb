@@ -51,6 +51,24 @@ Public Class DynamicPrefabsTests
         PrefabsTests.AssertBox(PrefabsTests.ColliderBox(db), 0.000001, -6.625, -12.5, -18.75, 9.625, 12.5, 18.75)
     End Sub
 
+    ''' <summary>
+    ''' Without a pin the opposite face holds, or the centre, or (None) the whole box follows the
+    ''' handle in the view plane.
+    ''' </summary>
+    <Theory>
+    <InlineData(DynamicBox.FixedPointMode_e.OppositeAlways, 8, 0, 13, 1.5, 0)>
+    <InlineData(DynamicBox.FixedPointMode_e.CenterAlways, 8, 0, 16, 0, 0)>
+    <InlineData(DynamicBox.FixedPointMode_e.None, 8, 3, 10, 3, 3)>
+    Public Sub DynamicBox_FixedPointModeChoosesTheAnchor(mode As DynamicBox.FixedPointMode_e, x As Double, y As Double, length As Double, cx As Double, cy As Double)
+        Dim db = InScene(New DynamicBox(10, 20, 30, True))
+        db.FixedPointMode = mode
+        Dim face = db.Children.First(Function(c) c.Metadatas.Name = "Face_XMax")
+        Drag(face, New Vect(5, 0, 0), New Vect(x, y, 0), Down)
+        Assert.Equal(length, db.Length, 9)
+        Assert.Equal(20.0, db.Width, 9)
+        Assert.Equal(New Vect(cx, cy, 0), db.Center)
+    End Sub
+
     <Fact>
     Public Sub DynamicRevolvedSolids_FollowTheirRadiusAndHeightHandles()
         ' Handles: base centre, top centre, rim; the cylinder comes last.
