@@ -1,0 +1,67 @@
+Imports GARLERIX.AllaVo.ModelManager.Converter.SOLIDWORKS
+Imports GARLERIX.AllaVo.ModelManager.DataModel
+Imports GARLERIX.Eagle
+
+Public Class DataModelTests
+
+    ''' <summary>Two 10 x 10 squares, at z = 0 and z = 5, of two triangles each.</summary>
+    Private Shared Function TwoLayers() As BodyDataModel
+        Dim tess As New TessellationDataModel
+        For Each z In {0.0, 5.0}
+            For Each p In {New Vect(0, 0, z), New Vect(10, 0, z), New Vect(10, 10, z), New Vect(0, 10, z)}
+                tess.Vertices.Add(tess.Vertices.Count, p)
+            Next
+        Next
+        For Each corners In {({0, 1, 2}), ({0, 2, 3}), ({4, 5, 6}), ({4, 6, 7})}
+            Dim facet As New FacetDataModel With {.FaceID = tess.Facets.Count \ 2}
+            facet.VerticesIDs.AddRange(corners)
+            tess.Facets.Add(tess.Facets.Count, facet)
+        Next
+        Return New BodyDataModel With {.Tessellation = tess}
+    End Function
+
+    <Fact>
+    Public Sub DataModel_BVH_FindsTheNearestFacet()
+        Dim body = TwoLayers()
+        Dim bvh As New DataModel_BVH(body)
+        bvh.BuildBVH()
+
+        Dim t As Double = Double.MaxValue
+        Dim hit As FacetDataModel = Nothing
+        bvh.IntersectBVH(New Ray With {.origin = New Vect(7, 3, 10), .direction = New Vect(0, 0, -1)}, 0, t, hit)
+        Assert.Same(body.Tessellation.Facets(2), hit)
+        Assert.Equal(5, t, 4)
+        ' From below, the lower square is the nearer one.
+        t = Double.MaxValue
+        bvh.IntersectBVH(New Ray With {.origin = New Vect(3, 7, -1), .direction = New Vect(0, 0, 1)}, 0, t, hit)
+        Assert.Same(body.Tessellation.Facets(1), hit)
+        Assert.Equal(1, t, 4)
+
+        t = Double.MaxValue
+        hit = Nothing
+        bvh.IntersectBVH(New Ray With {.origin = New Vect(20, 3, 10), .direction = New Vect(0, 0, -1)}, 0, t, hit)
+        Assert.Null(hit)
+        Assert.Equal(Double.MaxValue, t)
+    End Sub
+
+    <Fact>
+    Public Sub Storer_ChainsSegments()
+        Dim store As New Storer(6)
+        ' Segments given out of order and one of them reversed: 3-4, 1-2, 2-3, and 3-2 again.
+        store.Add(3, 4)
+        store.Add(1, 2)
+        store.Add(2, 3)
+        store.Add(3, 2)
+        Assert.Equal(1, store.GetFirst())
+        Assert.Equal({2, 3, 4, 4}, {store.GetNext(1), store.GetNext(2), store.GetNext(3), store.GetNext(4)})
+
+        ' A closed loop 0-1-2-0 starts where its first segment starts.
+        store.Clear()
+        store.Add(0, 1)
+        store.Add(1, 2)
+        store.Add(2, 0)
+        Assert.Equal(0, store.GetFirst())
+        Assert.Equal({1, 2, 0}, {store.GetNext(0), store.GetNext(1), store.GetNext(2)})
+    End Sub
+
+End Class
