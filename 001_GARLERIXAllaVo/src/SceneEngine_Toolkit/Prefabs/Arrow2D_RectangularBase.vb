@@ -11,10 +11,6 @@ Namespace SceneEngine_Toolkit.Prefabs
     Public Class Arrow2D_RectangularBase
         Inherits SceneObject
 
-        Public Overrides Function ToString() As String
-            Return "Arrow2D_RectangularBase : {ID:" & ID & "}"
-        End Function
-
         Public Sub New(Optional collidable As Boolean = False)
             Dim meshComp = CreateComponent(Of PredefinedMeshComponent)(0)
             meshComp.PredefinedMesh = PredefinedMesh_e.Arrow2D

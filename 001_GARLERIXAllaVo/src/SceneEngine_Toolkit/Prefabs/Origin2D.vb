@@ -12,10 +12,6 @@ Namespace SceneEngine_Toolkit.Prefabs
     Public Class Origin2D
         Inherits SceneObject
 
-        Public Overrides Function ToString() As String
-            Return "Origin2D : {ID:" & ID & "}"
-        End Function
-
         ''' <summary>
         ''' A collidable handle carries its own disc collider, of the Circle2D mesh's radius, so it
         ''' can be picked and its box read through GetCollider.
