@@ -36,9 +36,7 @@ Public Module AxisAlignBoxExtension
         Dim addX As Double = boxToOffset.XLength * ratioX
         Dim addY As Double = boxToOffset.YLength * ratioY
         Dim addZ As Double = boxToOffset.ZLength * ratioZ
-        Dim C As Vect = boxToOffset.Center
-        Return New AxisAlignBox((C.x - addX) * 0.5, (C.y - addY) * 0.5, (C.z - addZ) * 0.5, _
-                                (C.x + addX) * 0.5, (C.y + addY) * 0.5, (C.z + addZ) * 0.5)
+        Return OffsetByAdd(boxToOffset, addX, addY, addZ)
     End Function
 End Module
 End Namespace

@@ -16,7 +16,7 @@ Public Class TransformHelp
         ' so must not be Nothing; it is dereferenced before any check. Recursion stops at the
         ' object whose Parent is Nothing.
         If so.Parent IsNot Nothing Then
-            Return so.Parent.Transform.ApplyToVect(TransformVectFromSceneToSceneObject(vect, so.Parent), True)
+            Return so.Transform.ApplyToVect(TransformVectFromSceneToSceneObject(vect, so.Parent), True)
         Else
             Return so.Transform.ApplyToVect(vect, True)
         End If
@@ -30,7 +30,7 @@ Public Class TransformHelp
     ''' <returns></returns>
     Public Overloads Shared Function TransformVectFromSceneObjectToScene(ByVal vect As GARLERIX.Eagle.Vect, ByVal so As SceneObject) As GARLERIX.Eagle.Vect
         If so.Parent IsNot Nothing Then
-            Return TransformVectFromSceneToSceneObject(so.Parent.Transform.ApplyToVect(vect, False), so.Parent)
+            Return TransformVectFromSceneObjectToScene(so.Transform.ApplyToVect(vect, False), so.Parent)
         Else
             Return so.Transform.ApplyToVect(vect, False)
         End If
@@ -68,12 +68,12 @@ Public Class TransformHelp
     Public Overloads Shared Function TransformVectFromParentSceneObjectToScene(ByVal vect As GARLERIX.Eagle.Vect, ByVal so As SceneObject, ByVal parentLevel As Integer) As GARLERIX.Eagle.Vect
         If parentLevel > 0 Then
             If so.Parent IsNot Nothing Then
-                Return TransformVectFromSceneToParentSceneObject(vect, so.Parent, parentLevel - 1)
+                Return TransformVectFromParentSceneObjectToScene(vect, so.Parent, parentLevel - 1)
             Else
                 Return vect
             End If
         Else
-            Return TransformVectFromSceneToSceneObject(vect, so)
+            Return TransformVectFromSceneObjectToScene(vect, so)
         End If
     End Function
 
@@ -110,7 +110,7 @@ Public Class TransformHelp
         ' Steps needed are the depth difference: FromSO at level 1 and ToSO at level 3 gives 2,
         ' applying ToSO's and its parent's transforms.
         If FromSO.IsParentOf(ToSO, True) Then Return TransformVectFromParentToSceneObject(vect, ToSO, GetLevelInScene(ToSO) - GetLevelInScene(FromSO))
-        If FromSO.IsChildOf(ToSO, True) Then Return TransformVectFromParentToSceneObject(vect, FromSO, GetLevelInScene(FromSO) - GetLevelInScene(ToSO))
+        If FromSO.IsChildOf(ToSO, True) Then Return TransformVectFromSceneObjectToParent(vect, FromSO, GetLevelInScene(FromSO) - GetLevelInScene(ToSO))
         ' Neither contains the other: leave FromSO one level and retry from its parent. Each call
         ' moves FromSO toward the root, so the recursion ends once one of the checks above
         ' matches, at the latest when FromSO becomes Nothing.
@@ -127,7 +127,7 @@ Public Class TransformHelp
         ' Point counterpart of TransformVectFromSceneToSceneObject, using ApplyToPoint; same
         ' precondition that so is not Nothing.
         If so.Parent IsNot Nothing Then
-            Return so.Parent.Transform.ApplyToPoint(TransformPointFromSceneToSceneObject(point, so.Parent), True)
+            Return so.Transform.ApplyToPoint(TransformPointFromSceneToSceneObject(point, so.Parent), True)
         Else
             Return so.Transform.ApplyToPoint(point, True)
         End If
@@ -141,7 +141,7 @@ Public Class TransformHelp
     ''' <returns></returns>
     Public Overloads Shared Function TransformPointFromSceneObjectToScene(ByVal point As GARLERIX.Eagle.Vect, ByVal so As SceneObject) As GARLERIX.Eagle.Vect
         If so.Parent IsNot Nothing Then
-            Return TransformPointFromSceneToSceneObject(so.Parent.Transform.ApplyToPoint(point, False), so.Parent)
+            Return TransformPointFromSceneObjectToScene(so.Transform.ApplyToPoint(point, False), so.Parent)
         Else
             Return so.Transform.ApplyToPoint(point, False)
         End If
@@ -176,12 +176,12 @@ Public Class TransformHelp
     Public Overloads Shared Function TransformPointFromParentSceneObjectToScene(ByVal point As GARLERIX.Eagle.Vect, ByVal so As SceneObject, ByVal parentLevel As Integer) As GARLERIX.Eagle.Vect
         If parentLevel > 0 Then
             If so.Parent IsNot Nothing Then
-                Return TransformPointFromSceneToParentSceneObject(point, so.Parent, parentLevel - 1)
+                Return TransformPointFromParentSceneObjectToScene(point, so.Parent, parentLevel - 1)
             Else
                 Return point
             End If
         Else
-            Return TransformPointFromSceneToSceneObject(point, so)
+            Return TransformPointFromSceneObjectToScene(point, so)
         End If
     End Function
 
@@ -210,7 +210,7 @@ Public Class TransformHelp
         If FromSO Is ToSO Then Return point
         If FromSO Is Nothing Then Return TransformPointFromSceneToSceneObject(point, ToSO)
         If FromSO.IsParentOf(ToSO, True) Then Return TransformPointFromParentToSceneObject(point, ToSO, GetLevelInScene(ToSO) - GetLevelInScene(FromSO))
-        If FromSO.IsChildOf(ToSO, True) Then Return TransformPointFromParentToSceneObject(point, FromSO, GetLevelInScene(FromSO) - GetLevelInScene(ToSO))
+        If FromSO.IsChildOf(ToSO, True) Then Return TransformPointFromSceneObjectToParent(point, FromSO, GetLevelInScene(FromSO) - GetLevelInScene(ToSO))
         Return TransformPointFromSceneObjectToSceneObject(FromSO.Transform.ApplyToPoint(point, False), FromSO.Parent, ToSO)
     End Function
 
@@ -223,7 +223,7 @@ Public Class TransformHelp
     Public Overloads Shared Function TransformRayFromSceneToSceneObject(ByVal ray As GARLERIX.Eagle.Ray, ByVal so As SceneObject) As GARLERIX.Eagle.Ray
         ' Ray counterpart using ApplyTo; so must not be Nothing.
         If so.Parent IsNot Nothing Then
-            Return so.Parent.Transform.ApplyTo(TransformRayFromSceneToSceneObject(ray, so.Parent), True)
+            Return so.Transform.ApplyTo(TransformRayFromSceneToSceneObject(ray, so.Parent), True)
         Else
             Return so.Transform.ApplyTo(ray, True)
         End If
@@ -237,7 +237,7 @@ Public Class TransformHelp
     ''' <returns></returns>
     Public Overloads Shared Function TransformRayFromSceneObjectToScene(ByVal ray As GARLERIX.Eagle.Ray, ByVal so As SceneObject) As GARLERIX.Eagle.Ray
         If so.Parent IsNot Nothing Then
-            Return TransformRayFromSceneToSceneObject(so.Parent.Transform.ApplyTo(ray, False), so.Parent)
+            Return TransformRayFromSceneObjectToScene(so.Transform.ApplyTo(ray, False), so.Parent)
         Else
             Return so.Transform.ApplyTo(ray, False)
         End If
@@ -272,12 +272,12 @@ Public Class TransformHelp
     Public Overloads Shared Function TransformRayFromParentSceneObjectToScene(ByVal ray As GARLERIX.Eagle.Ray, ByVal so As SceneObject, ByVal parentLevel As Integer) As GARLERIX.Eagle.Ray
         If parentLevel > 0 Then
             If so.Parent IsNot Nothing Then
-                Return TransformRayFromSceneToParentSceneObject(ray, so.Parent, parentLevel - 1)
+                Return TransformRayFromParentSceneObjectToScene(ray, so.Parent, parentLevel - 1)
             Else
                 Return ray
             End If
         Else
-            Return TransformRayFromSceneToSceneObject(ray, so)
+            Return TransformRayFromSceneObjectToScene(ray, so)
         End If
     End Function
 
@@ -305,7 +305,7 @@ Public Class TransformHelp
         If FromSO Is ToSO Then Return ray
         If FromSO Is Nothing Then Return TransformRayFromSceneToSceneObject(ray, ToSO)
         If FromSO.IsParentOf(ToSO, True) Then Return TransformRayFromParentToSceneObject(ray, ToSO, GetLevelInScene(ToSO) - GetLevelInScene(FromSO))
-        If FromSO.IsChildOf(ToSO, True) Then Return TransformRayFromParentToSceneObject(ray, FromSO, GetLevelInScene(FromSO) - GetLevelInScene(ToSO))
+        If FromSO.IsChildOf(ToSO, True) Then Return TransformRayFromSceneObjectToParent(ray, FromSO, GetLevelInScene(FromSO) - GetLevelInScene(ToSO))
         Return TransformRayFromSceneObjectToSceneObject(FromSO.Transform.ApplyTo(ray, False), FromSO.Parent, ToSO)
     End Function
 

@@ -193,7 +193,8 @@ Namespace ModelManager.DataModel
         End Sub
 
         Private Function IntersectAABB(ByVal ray As Ray, ByVal aabb As AxisAlignBox, ByRef t As Double) As Boolean
-            Return Collision.IsColliding(aabb, ray, t)
+            Dim tBox As Double
+            Return Collision.IsColliding(aabb, ray, tBox)
         End Function
 
         ''' <summary>

@@ -68,7 +68,7 @@ Namespace ModelManager.Converter.ELVENOMesh
                     If values(index + 1) = 1.0 Then 'next is vertexflag
                         index += 5  'skip flags
                     Else
-                        index += 1
+                        index += 2
                     End If
                     index += 1
                 Next
@@ -121,7 +121,7 @@ Namespace ModelManager.Converter.ELVENOMesh
                     If values(index + 1) = 1.0 Then
                         index += 5
                     Else
-                        index += 1
+                        index += 2
                     End If
                     Finz(i) = values(index)
                     index += 1
