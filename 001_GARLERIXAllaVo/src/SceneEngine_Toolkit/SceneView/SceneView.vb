@@ -179,7 +179,6 @@ Namespace SceneEngine_Toolkit.SceneView
                     Dim temp As SceneObject = GetNearestCollision(ray, onlyVisible, obj, shortestTravel)
                     If temp IsNot Nothing Then
                         result = temp
-                        shortestTravel = travel
                     End If
                 Next
             Else
@@ -204,7 +203,6 @@ Namespace SceneEngine_Toolkit.SceneView
                         Dim temp As SceneObject = GetNearestCollision(localRay, onlyVisible, obj, shortestTravel)
                         If temp IsNot Nothing Then
                             result = temp
-                            shortestTravel = travel
                         End If
                     Next
                 Else
