@@ -3,9 +3,10 @@
 // and calls their TelvaBex.IGLDraw.Draw when it paints, raises MouseDownEvent, MouseUpEvent and MouseMoveEvent
 // from the mouse input on the control, and keeps the view transform that the orientation and zoom commands set.
 //
-// XFormView is that transform in the 16-value layout: rotation 0-8, translation 9-11, scale 12. A model point p
-// shows at the pixel (x, y) = scale * (p . R) + T, with x to the right and y downwards from the control's top left
-// corner and z into the screen; the columns of R are the screen's right, down and depth axes in the model.
+// XFormView is that transform in the 16-value layout of the geometry kernel and the scene engine: rotation 0-8 row
+// by row, translation 9-11, scale 12. A model point p shows at the pixel (x, y) = scale * R p + T, with x to the
+// right and y downwards from the control's top left corner and z into the screen; the rows of R are the screen's
+// right, down and depth axes in the model.
 using System;
 using System.Collections.Generic;
 using System.Windows.Forms;
@@ -109,7 +110,7 @@ namespace AxELVENOVueLib
                 for (int j = 0; j < 3; j++)
                 {
                     for (int i = 0; i < 3; i++)
-                        xform[3 * i + j] = m_View.Axes[j][i];
+                        xform[3 * j + i] = m_View.Axes[j][i];
                     xform[9 + j] = middle[j] - m_View.Scale * Dot(m_View.Centre, m_View.Axes[j]);
                 }
                 xform[12] = m_View.Scale;
