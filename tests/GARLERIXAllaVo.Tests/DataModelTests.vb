@@ -1,6 +1,10 @@
+Imports GARLERIX.AllaVo.ModelManager.Converter.ELVENOMesh
 Imports GARLERIX.AllaVo.ModelManager.Converter.SOLIDWORKS
 Imports GARLERIX.AllaVo.ModelManager.DataModel
+Imports GARLERIX.AllaVo.ModelManager.SceneEngine_Toolkit
+Imports GARLERIX.AllaVo.SceneEngine_Toolkit.SceneView
 Imports GARLERIX.Eagle
+Imports GARLERIX.Eagle.SceneEngine
 
 Public Class DataModelTests
 
@@ -62,6 +66,29 @@ Public Class DataModelTests
         store.Add(2, 0)
         Assert.Equal(0, store.GetFirst())
         Assert.Equal({1, 2, 0}, {store.GetNext(0), store.GetNext(1), store.GetNext(2)})
+    End Sub
+
+    <Fact>
+    Public Sub BodyDataModel_BVHObject_PicksFaceEdgeAndVertex()
+        Dim body = MeshTests.TwoFaceSquare().ToBodyDataModelEx()
+        Dim bvh As New BodyDataModel_BVHObject
+        bvh.AddBDM(body)
+        bvh.BuildBVH()
+        Dim view As New SceneView
+        view.Scene.Add(bvh, True)
+        ' The view looks along Z; a screen point is a scene point.
+        Dim xform As Double() = {1, 0, 0, 0, 1, 0, 0, 0, 1, 0, 0, 0, 1, 0, 0, 0}
+        Dim picked = Function(x As Double, y As Double)
+                         view.MouseMove(x, y, xform)
+                         Return view.Scene.Hover.HoveredObject?.GetCollider()
+                     End Function
+
+        Assert.Equal(0, Assert.IsType(Of BodyDataModel_BVHObject.FacetCollider)(picked(7, 3)).FaceID)
+        Assert.Equal(1, Assert.IsType(Of BodyDataModel_BVHObject.FacetCollider)(picked(2, 8)).FaceID)
+        Assert.Equal(0, Assert.IsType(Of BodyDataModel_BVHObject.FinCollider)(picked(5, 5)).EdgeID)
+        Dim corner = body.Vertices(0).Position
+        Assert.IsType(Of SphereCollider)(picked(corner.x, corner.y))
+        Assert.Null(picked(12, 5))
     End Sub
 
 End Class

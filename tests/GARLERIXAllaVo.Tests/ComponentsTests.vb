@@ -1,0 +1,125 @@
+Imports GARLERIX.AllaVo.SceneEngine_Toolkit
+Imports GARLERIX.AllaVo.SceneEngine_Toolkit.Colliders
+Imports GARLERIX.AllaVo.SceneEngine_Toolkit.Components
+Imports GARLERIX.AllaVo.SceneEngine_Toolkit.Enums
+Imports GARLERIX.AllaVo.SceneEngine_Toolkit.SceneView
+Imports GARLERIX.Eagle
+Imports GARLERIX.Eagle.SceneEngine
+
+Public Class ComponentsTests
+
+    Private Shared ReadOnly Down As New Vect(0, 0, -1)
+
+    Private Shared Function Hits(collider As Collider, x As Double, y As Double) As Boolean
+        Dim travel As Double
+        Return collider.IsColliding(New Ray With {.origin = New Vect(x, y, 5), .direction = Down}, travel)
+    End Function
+
+    <Fact>
+    Public Sub Colliders_TestRaysAgainstTheirShapes()
+        Dim so As New SceneObject
+        Dim disc = so.CreateCollider(Of Circle2DCollider)()
+        disc.Init(2)
+        Assert.Equal({True, True, False}, {Hits(disc, 0, 0), Hits(disc, 0, 2), Hits(disc, 1.5, 1.5)})
+        Dim ring = so.CreateCollider(Of QuadrantAnnulus2DCollider)()
+        ring.Init(1, 2)
+        Assert.Equal({False, True, False, False}, {Hits(ring, 0.5, 0), Hits(ring, 1, 1), Hits(ring, -1, 1), Hits(ring, 2, 1)})
+        Dim rect As New AxisAlignRectangle2DCollider(0, 0, 0, 0)
+        rect.Init(4, 2)
+        Assert.Equal({True, True, False}, {Hits(rect, -2, 1), Hits(rect, 1.9, -0.9), Hits(rect, 0, 1.1)})
+        Dim triangle = so.CreateCollider(Of Triangle2DCollider)()
+        triangle.Init(New Vect(0, 0, 0), New Vect(4, 0, 0), New Vect(0, 4, 0))
+        Assert.Equal({True, True, False}, {Hits(triangle, 1, 1), Hits(triangle, 2, 2), Hits(triangle, 3, 2)})
+        Assert.Equal(4, triangle.BoundingBox.YLength)
+    End Sub
+
+    <Fact>
+    Public Sub ManipulatorComponent_DragsAlongItsParentsXAxis()
+        ' The parent is turned a quarter about Z, so its X axis is the scene's Y.
+        Dim view As New SceneView
+        Dim parent As New SceneObject
+        parent.Transform.Position = New Vect(10, 0, 0)
+        parent.Transform.Rotate(Quaternion.RotationBetween(Vect.UnitX, Vect.UnitY))
+        Dim handle As New SceneObject
+        handle.Transform.Position = New Vect(1, 0, 0)
+        parent.AddChild(handle)
+        view.Scene.Add(parent, False)
+        Dim manipulator = handle.CreateComponent(Of ManipulatorComponent)()
+        manipulator.Constraint = ManipulatorComponent.MovementConstraint_e.X_Translation
+        Dim dragged As Vect
+        AddHandler manipulator.OnDrag, Sub(s, e) dragged = e.Position
+
+        view.Scene.Ray = New Ray With {.origin = New Vect(12, 4, 5), .direction = Down}
+        manipulator.StartDrag()
+        Assert.True(manipulator.InDrag)
+        ' The cursor moves 2 along the scene's Y and 3 along X: only the 2 along the axis count.
+        view.Scene.Ray = New Ray With {.origin = New Vect(15, 6, 5), .direction = Down}
+        manipulator.SetDragPosition()
+        Assert.True(handle.Transform.Position.Distance(New Vect(3, 0, 0)) < 0.000001, handle.Transform.Position.ToString())
+        Assert.Equal(handle.Transform.Position, dragged)
+        manipulator.EndDrag()
+        Assert.False(manipulator.InDrag)
+    End Sub
+
+    <Fact>
+    Public Sub ViewComponents_UpdateOnEachDraw()
+        Dim view As New SceneView
+        Dim root As New SceneObject
+        root.CreateComponent(Of ViewScaledComponent)()
+        root.CreateComponent(Of ViewDepthTestComponent)()
+        Dim near As New SceneObject, far As New SceneObject
+        near.Transform.Position = New Vect(0, 0, 2)
+        far.Transform.Position = New Vect(0, 0, 5)
+        root.AddChild(near)
+        root.AddChild(far)
+        For Each axis In {ViewTransparencyComponent.ViewTransparencyReference_e.AxisX, ViewTransparencyComponent.ViewTransparencyReference_e.AxisZ}
+            Dim marker As New SceneObject
+            Dim render = marker.CreateComponent(Of Render3D)()
+            render.BaseMaterial = New BaseSpecularMaterial With {.Transparency = 0.2}
+            render.BaseMaterial2D = New Material2D With {.Alpha = 1}
+            marker.CreateComponent(Of ViewTransparencyComponent)().Reference = axis
+            view.Scene.Add(marker, False)
+        Next
+        view.Scene.Add(root, False)
+
+        ' The view looks along Z with a scale of 4.
+        Dim xform As Double() = {1, 0, 0, 0, 1, 0, 0, 0, 1, 0, 0, 0, 4, 0, 0, 0}
+        view.Draw(xform)
+        Assert.Equal(New Vect(0.25), root.Transform.Scale)
+        Assert.Equal({far, near}, root.Children)
+        ' Seen across its X axis the marker keeps its look; seen along its Z axis it is hidden.
+        Dim markers = view.Scene.GetAllObjects().Take(2).ToArray()
+        Assert.True(markers(0).Active)
+        Assert.Equal(0.2, DirectCast(markers(0).GetComponent(Of Render3D)().BaseMaterial, BaseSpecularMaterial).Transparency, 6)
+        Assert.False(markers(1).Active)
+    End Sub
+
+    <Fact>
+    Public Sub ClickActionComponent_RunsTheButtonsAction()
+        Dim view As New SceneView
+        Dim button As New SceneObject With {.Tag = New SceneObjectTag With {.Name = "FRONT"}}
+        view.Scene.Add(button, False)
+        Dim click = button.CreateComponent(Of ClickActionComponent)()
+        Dim calls As New List(Of String)
+        click.LeftClickAction = Sub(s, tag) calls.Add("left " & tag)
+        click.RightClickAction = Sub(s, tag) calls.Add("right " & tag)
+
+        view.Scene.Hover.HoverOne(button)
+        view.MouseDown(0, 0, MouseButton_e.LEFT)
+        click.Invoke(MouseButton_e.RIGHT)
+        click.Invoke(MouseButton_e.MIDDLE)
+        Assert.Equal({"left FRONT", "right "}, calls)
+    End Sub
+
+    <Fact>
+    Public Sub ColorsMgr_SetsTheFaceOpacity()
+        ColorsMgr.SetMeshFaceTransparency(0.3)
+        Assert.Equal(0.3, DirectCast(ColorsMgr.MeshFaceDefault, BaseSpecularMaterial).Opacity, 6)
+        Assert.Equal(0.3, DirectCast(ColorsMgr.MeshFaceSelected, BaseSpecularMaterial).Opacity, 6)
+        Assert.Equal(1, DirectCast(ColorsMgr.MeshFaceSelected2, BaseSpecularMaterial).Opacity, 6)
+        ColorsMgr.SetMeshFaceTransparency(1)
+        Assert.Equal(255, ColorsMgr.HoverMaterial.Albedo.B)
+        Assert.NotSame(ColorsMgr.HoverMaterial, ColorsMgr.SelectMaterial)
+    End Sub
+
+End Class
