@@ -1,4 +1,6 @@
 Imports GARLERIX.Eagle
+Imports GARLERIX.Eagle.SceneEngine
+Imports GARLERIX.AllaVo.SceneEngine_Toolkit.Components
 Imports GARLERIX.AllaVo.SceneEngine_Toolkit.Enums
 Imports GARLERIX.AllaVo.SceneEngine_Toolkit.Prefabs
 Imports GARLERIX.AllaVo.SceneEngine_Toolkit.SceneView
@@ -59,12 +61,17 @@ Public Class SceneViewAdapterTests
             Dim scene As New NotedSceneView()
             Dim box As New Box(40, 40, 40, True)
             scene.Scene.Add(box, True)
+            Dim handle As New SceneObject
+            handle.CreateComponent(Of ViewScaledComponent)()
+            scene.Scene.Add(handle, False)
 
             ' The adapter registers itself and asks for a repaint: the first draw sets the front view, fitted to the box.
             Assert.Null(scene.LinkSceneToView(view))
             Assert.Null(scene.LinkSceneToView(New Button()))
             Assert.Equal(1, scene.Draws)
             Assert.Equal(0.9 * 200 / 40, CType(view.XFormView, Double())(12), 9)
+            ' A view-scaled object keeps its size in pixels.
+            Assert.Equal(40 / (0.9 * 200), handle.Transform.Scale.x, 9)
 
             view.Play("move", MouseButtons.None, 100, 100)
             view.Play("down", MouseButtons.Right, 100, 100)
