@@ -44,5 +44,21 @@ namespace GARLERIX.NetTools
             PropertyViewVariable variable = value as PropertyViewVariable;
             return variable == null ? "" : variable.DisplayValue;
         }
+
+        /// <summary>Paints the cell, then its display text in the style's colour.</summary>
+        protected override void Paint(Graphics graphics, Rectangle clipBounds, Rectangle cellBounds, int rowIndex,
+            DataGridViewElementStates cellState, object value, object formattedValue, string errorText,
+            DataGridViewCellStyle cellStyle, DataGridViewAdvancedBorderStyle advancedBorderStyle, DataGridViewPaintParts paintParts)
+        {
+            // The text is drawn here, so the base paints everything else.
+            DataGridViewPaintParts rest = paintParts & ~DataGridViewPaintParts.ContentForeground;
+            if (rest != 0)
+                base.Paint(graphics, clipBounds, cellBounds, rowIndex, cellState, value, formattedValue, errorText, cellStyle, advancedBorderStyle, rest);
+            if ((paintParts & DataGridViewPaintParts.ContentForeground) == 0 || !(formattedValue is string text))
+                return;
+            bool selected = (cellState & DataGridViewElementStates.Selected) != 0;
+            TextRenderer.DrawText(graphics, text, cellStyle.Font, cellBounds, selected ? cellStyle.SelectionForeColor : cellStyle.ForeColor,
+                TextFormatFlags.VerticalCenter | TextFormatFlags.EndEllipsis);
+        }
     }
 }

@@ -37,6 +37,46 @@ Public Class ControlsTests
         End Using
     End Sub
 
+    ''' <summary>A group panel the test clicks with the pointer at a point of the panel.</summary>
+    Private Class ClickedPanel
+        Inherits GroupPanel
+        Public Sub ClickAt(x As Integer, y As Integer)
+            Cursor.Position = PointToScreen(New Point(x, y))
+            OnClick(EventArgs.Empty)
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub GroupPanel_ClicksToggleOnlyInTitleUnlessActionCancels()
+        Using form As New Form(), panel As New ClickedPanel With {.Size = New Size(200, 120), .WithAction = True, .ActionImage = New Bitmap(16, 16)}
+            form.Controls.Add(panel)
+            form.Show()
+            Draw(panel).Dispose()
+            Dim cancel = True
+            AddHandler panel.ActionClicked, Sub(s, e) e.Cancel = cancel
+
+            panel.ClickAt(50, 60)
+            Assert.Equal(GroupPanel.PanelState.Expand, panel.State)
+            panel.ClickAt(168, 10)
+            Assert.Equal(GroupPanel.PanelState.Expand, panel.State)
+            cancel = False
+            panel.ClickAt(168, 10)
+            Assert.Equal(GroupPanel.PanelState.Collapse, panel.State)
+            panel.ClickAt(50, 10)
+            Assert.Equal(GroupPanel.PanelState.Expand, panel.State)
+
+            ' A panel that may not expand collapses at once and stays collapsed; one that may not
+            ' collapse expands again.
+            panel.CanExpand = False
+            Assert.Equal(GroupPanel.PanelState.Collapse, panel.State)
+            panel.ClickAt(50, 10)
+            Assert.Equal(GroupPanel.PanelState.Collapse, panel.State)
+            panel.CanCollapse = False
+            Assert.True(panel.CanExpand)
+            Assert.Equal(120, panel.Height)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ShadowPanel_PaintsBodyAndShadow()
         Using panel As New ShadowPanel With {.Size = New Size(100, 80), .PanelColor = Color.Red, .ShadowColor = Color.Black,

@@ -1,4 +1,6 @@
+Imports GARLERIX.AllaVo
 Imports GARLERIX.AllaVo.SceneSelection
+Imports GARLERIX.NetTools
 
 Public Class SceneSelectionTests
 
@@ -26,9 +28,49 @@ Public Class SceneSelectionTests
             ctrl.RemoveItem(12)
             Assert.Equal("Edge 3|Face 5", String.Join("|", ctrl.Items))
             lb.SelectedIndex = 1
-            ' The Delete key as it reaches the list box.
-            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lb, {New KeyEventArgs(Keys.Delete)})
+            Raise(lb, "OnKeyDown", New KeyEventArgs(Keys.Delete))
             Assert.Equal("Edge 3", String.Join("|", ctrl.Items))
+        End Using
+    End Sub
+
+    ''' <summary>Raises a mouse or key event on a control as the user's action would.</summary>
+    Private Shared Sub Raise(control As Control, handler As String, e As EventArgs)
+        GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {e})
+    End Sub
+
+    <Fact>
+    Public Sub SceneSelectionCtrl_PressSwitchesPickModeAndDeleteAnnouncesItself()
+        Using ctrl As New SceneSelectionCtrl()
+            ctrl.AddItem(1)
+            ctrl.AddItem(2)
+            Dim lb = List(ctrl)
+            Dim press = Sub(y As Integer) Raise(lb, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 30, y, 0))
+            press(100)
+            Assert.True(ctrl.OnSelection)
+            Assert.Equal(Color.FromArgb(207, 228, 247).ToArgb(), lb.BackColor.ToArgb())
+            press(5)
+            Assert.True(ctrl.OnSelection)
+            press(100)
+            Assert.False(ctrl.OnSelection)
+            Assert.Equal(Color.White, lb.BackColor)
+
+            Dim announced As String = Nothing
+            AddHandler ctrl.SelectedItemsDeleting, Sub(s, e) announced = String.Join("|", ctrl.SelectedItems)
+            lb.SelectedIndex = 0
+            Raise(lb, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+            Assert.Equal("Face 1", announced)
+            Assert.Equal("Face 2", String.Join("|", ctrl.Items))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SceneSelectionCtrl_ImageSizeTakesGripFromResources()
+        Using ctrl As New SceneSelectionCtrl()
+            Dim grip = ctrl.Controls.Find("pExtendList", True).Single()
+            Assert.Equal(New Size(8, 8), grip.BackgroundImage.Size)
+            ctrl.UIImageSizeToUse = NetToolsMgr.UIImageSizeToUse_e.Is40x40
+            Assert.Equal(New Size(16, 16), grip.BackgroundImage.Size)
+            Assert.Null(ResourcesMgr.GetResourceObject("NO_SUCH_IMAGE"))
         End Using
     End Sub
 
@@ -56,6 +98,13 @@ Public Class SceneSelectionTests
             form.Controls.Add(grid)
             form.Show()
             Assert.Equal("Face 7", grid.Rows(0).Cells(0).FormattedValue)
+            Dim cell = grid.GetCellDisplayRectangle(0, 0, False)
+            grid.ClearSelection()
+            Using bmp As New Bitmap(grid.Width, grid.Height)
+                grid.DrawToBitmap(bmp, New Rectangle(Point.Empty, grid.Size))
+                Dim text = From x In Enumerable.Range(cell.Left, cell.Width) From y In Enumerable.Range(cell.Top, cell.Height) Select bmp.GetPixel(x, y)
+                Assert.True(text.Any(Function(c) c.R > 200 AndAlso c.G < 80), "warning shown in red")
+            End Using
 
             grid.CurrentCell = grid.Rows(0).Cells(0)
             Assert.True(grid.BeginEdit(False))
