@@ -8,14 +8,15 @@ namespace GARLERIX.MGEOMNetTools
     public static class MGEOMGlobals
     {
         /// <summary>
-        /// The XForm that undoes XForm (16 values: matrix row by row in 0-8, translation 9-11, scale 12).
+        /// The XForm that undoes XForm (16 values: matrix row by row in 0-8, translation 9-11, scale 12). The scale
+        /// stays, and the inverse matrix is divided by its square: the inverse of a view's transform still gives the
+        /// view's scale, which the view-scaled components read.
         /// </summary>
         public static double[] InverseXForm(double[] XForm)
         {
             var inverse = (double[])XForm.Clone();
             double[] m = Matrix3.Inverse(XForm).m;
-            System.Array.Copy(m, inverse, 9);
-            inverse[12] = 1 / XForm[12];
+            for (int i = 0; i < 9; i++) inverse[i] = m[i] / (XForm[12] * XForm[12]);
             var t = new Vect(XForm[9], XForm[10], XForm[11]);
             t.TransformFromXForm(inverse, false);
             inverse[9] = -t.x;
