@@ -62,6 +62,35 @@ Public Class ComponentsTests
     End Sub
 
     <Fact>
+    Public Sub ManipulatorComponent_TurnsItsParentUnderARotation()
+        Dim view As New SceneView
+        Dim parent As New SceneObject
+        Dim handle As New SceneObject
+        handle.Transform.Position = New Vect(5, 0, 0)
+        parent.AddChild(handle)
+        view.Scene.Add(parent, False)
+        Dim manipulator = handle.CreateComponent(Of ManipulatorComponent)()
+        manipulator.Constraint = ManipulatorComponent.MovementConstraint_e.Z_Rotation
+        manipulator.MoveParent = True
+
+        view.Scene.Ray = New Ray With {.origin = New Vect(5, 0, 5), .direction = Down}
+        manipulator.StartDrag()
+        ' A quarter turn of the cursor about the parent's origin turns the parent a quarter.
+        view.Scene.Ray = New Ray With {.origin = New Vect(0, 2, 5), .direction = Down}
+        manipulator.SetDragPosition()
+        Assert.True(parent.Transform.X.Distance(Vect.UnitY) < 0.000001)
+        Assert.True(TransformHelp.TransformPointFromSceneObjectToScene(New Vect(), handle).Distance(New Vect(0, 5, 0)) < 0.000001)
+        ' Again from the start rotation, not on top of the last one.
+        manipulator.SetDragPosition()
+        Assert.True(parent.Transform.X.Distance(Vect.UnitY) < 0.000001)
+
+        manipulator.Constraint = ManipulatorComponent.MovementConstraint_e.None
+        view.Scene.Ray = New Ray With {.origin = New Vect(-3, 0, 5), .direction = Down}
+        manipulator.SetDragPosition()
+        Assert.True(parent.Transform.X.Distance(Vect.UnitY) < 0.000001)
+    End Sub
+
+    <Fact>
     Public Sub ViewComponents_UpdateOnEachDraw()
         Dim view As New SceneView
         Dim root As New SceneObject
@@ -81,6 +110,10 @@ Public Class ComponentsTests
             view.Scene.Add(marker, False)
         Next
         view.Scene.Add(root, False)
+        Dim oriented As New SceneObject
+        oriented.CreateComponent(Of ViewOrientedComponent)()
+        oriented.CreateComponent(Of ViewPositionnedComponent)().InitialPosition = New Vect(2, 3, 0)
+        view.Scene.Add(oriented, False)
 
         ' The view looks along Z with a scale of 4.
         Dim xform As Double() = {1, 0, 0, 0, 1, 0, 0, 0, 1, 0, 0, 0, 4, 0, 0, 0}
@@ -92,6 +125,9 @@ Public Class ComponentsTests
         Assert.True(markers(0).Active)
         Assert.Equal(0.2, DirectCast(markers(0).GetComponent(Of Render3D)().BaseMaterial, BaseSpecularMaterial).Transparency, 6)
         Assert.False(markers(1).Active)
+        ' Z turned toward the camera about the fixed X; placed 2 along the view's X and 3 against its Y.
+        Assert.True(oriented.Transform.Z.Distance(Down) < 0.000001 AndAlso oriented.Transform.X.Distance(Vect.UnitX) < 0.000001)
+        Assert.Equal(New Vect(2, -3, 0), oriented.Transform.Position)
     End Sub
 
     <Fact>

@@ -56,6 +56,7 @@ Public Class MeshTests
 
     <Fact>
     Public Sub ToBodyDataModelEx_AndOneFaceBack()
+        Assert.Null(CType(Nothing, TelvaBex.ELVENOMesh).ToBodyDataModelEx())
         Dim body = TwoFaceSquare().ToBodyDataModelEx()
         Assert.Equal(4, body.Tessellation.Vertices.Count)
         Assert.Equal({0, 1, 2}, body.Tessellation.Facets(0).VerticesIDs)
