@@ -29,6 +29,8 @@ Public Class DragResizeTests
             Assert.Equal(New Rectangle(40, 20, 70, 45), a.Bounds)
             a.Drag(New Point(1, 20), New Point(11, 20))
             Assert.Equal(New Rectangle(50, 20, 60, 45), a.Bounds)
+            a.Drag(New Point(20, 20), New Point(500, 20))
+            Assert.Equal(New Rectangle(240, 20, 60, 45), a.Bounds)
             b.Drag(New Point(20, 20), New Point(50, 30))
             Assert.Equal(New Rectangle(100, 10, 50, 40), b.Bounds)
             Assert.Equal("a=True b=False", String.Join(" ", resizer.TargetControls.Select(Function(t) t.Key & "=" & t.Value)))
