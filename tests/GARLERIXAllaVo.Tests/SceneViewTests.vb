@@ -28,6 +28,11 @@ Public Class SceneViewTests
         manipulator.Constraint = ManipulatorComponent.MovementConstraint_e.X_Translation
         manipulator.MoveParent = True
 
+        ' An inactive object is not picked: the one behind it is.
+        near.Active = False
+        view.MouseMove(100, 100, Front)
+        Assert.Same(far, view.Scene.Hover.HoveredObject)
+        near.Active = True
         view.MouseMove(100, 100, Front)
         Assert.Same(near, view.Scene.Hover.HoveredObject)
         view.MouseDown(100, 100, MouseButton_e.LEFT)
