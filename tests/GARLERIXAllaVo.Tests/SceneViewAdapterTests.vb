@@ -99,14 +99,17 @@ Public Class SceneViewAdapterTests
             scene.RedrawAllViews()
             Assert.Equal(draws + 1, scene.Draws)
 
+            ' Unlinked, the view neither draws the scene nor passes it the mouse.
             scene.UnlinkToView(view)
             view.Repaint()
             view.Play("move", MouseButtons.None, 50, 50)
+            Assert.Equal(draws + 1, scene.Draws)
+            scene.LinkSceneToView(view)
             scene.LinkSceneToView(other)
-            draws = scene.Draws
             scene.UnlinkToAllViews()
-            other.Repaint()
-            other.Play("move", MouseButtons.None, 50, 50)
+            draws = scene.Draws
+            view.Repaint()
+            view.Play("move", MouseButtons.None, 50, 50)
             Assert.Equal(draws, scene.Draws)
             Assert.Equal(4, scene.Noted.Count)
         End Using
