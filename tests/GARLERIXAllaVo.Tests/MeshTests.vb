@@ -72,6 +72,14 @@ Public Class MeshTests
         Assert.Equal(3.0, back(1))
         Assert.Equal({0.0, 0, 0, 10, 10, 0, 0, 10, 0}, back.Skip(2).Take(9))
         Assert.Equal({1.0, 0, 1, 2, 1}, {back(11), back(12), back(15), back(18), back(22)})
+
+        ' A prefab mesh is one face: all its facets, and the same outline back.
+        Dim quadrant = PredefinedMeshModule.GetPrefabMesh(PredefinedMesh_e.Quadrant2D)
+        Dim v = Values(quadrant)
+        body = quadrant.ToBodyDataModelEx()
+        Assert.Equal(v(2 + 3 * v(1)), Assert.Single(body.Faces).FacetsIDs.Count)
+        Dim box = body.Faces(0).ToELVENOMeshEx().box
+        Assert.Equal({0.0, 0, 50, 50}, {box.xmin, box.ymin, box.xmax, box.ymax})
     End Sub
 
 End Class
