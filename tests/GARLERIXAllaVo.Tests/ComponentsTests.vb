@@ -137,6 +137,40 @@ Public Class ComponentsTests
     End Sub
 
     <Fact>
+    Public Sub ViewPositionnedComponent_PlacesInViewAxesUnderATurnedParent()
+        Dim view As New SceneView
+        Dim parent As New SceneObject
+        parent.Transform.Rotate(Quaternion.RotationBetween(Vect.UnitY, Vect.UnitZ))
+        Dim placed As New SceneObject
+        parent.AddChild(placed)
+        view.Scene.Add(parent, False)
+        placed.CreateComponent(Of ViewPositionnedComponent)().InitialPosition = New Vect(2, 3, 1)
+
+        view.Draw({1, 0, 0, 0, 1, 0, 0, 0, 1, 0, 0, 0, 4, 0, 0, 0})
+        Dim due = 2 * Vect.UnitX - 3 * Vect.UnitY + view.Scene.Ray.direction.Normalized
+        Assert.True(TransformHelp.TransformPointFromSceneObjectToScene(New Vect(), placed).Distance(due) < 0.000001)
+    End Sub
+
+    <Fact>
+    Public Sub ManipulatorComponent_DragsInTheViewPlaneUnderATurnedParent()
+        Dim view As New SceneView
+        Dim parent As New SceneObject
+        parent.Transform.Rotate(Quaternion.RotationBetween(Vect.UnitY, Vect.UnitZ))
+        Dim held As New SceneObject, handle As New SceneObject
+        parent.AddChild(held)
+        held.AddChild(handle)
+        view.Scene.Add(parent, False)
+        Dim manipulator = handle.CreateComponent(Of ManipulatorComponent)()
+        manipulator.Constraint = ManipulatorComponent.MovementConstraint_e.View_Translation
+
+        view.Scene.Ray = New Ray With {.origin = New Vect(0, 0, 5), .direction = Down}
+        manipulator.StartDrag()
+        view.Scene.Ray = New Ray With {.origin = New Vect(3, 2, 5), .direction = Down}
+        manipulator.SetDragPosition()
+        Assert.True(TransformHelp.TransformPointFromSceneObjectToScene(New Vect(), handle).Distance(New Vect(3, 2, 0)) < 0.000001)
+    End Sub
+
+    <Fact>
     Public Sub ClickActionComponent_RunsTheButtonsAction()
         Dim view As New SceneView
         Dim button As New SceneObject With {.Tag = New SceneObjectTag With {.Name = "FRONT"}}

@@ -78,6 +78,15 @@ Public Class ControlsTests
     End Sub
 
     <Fact>
+    Public Sub GroupPanel_LongTitleStopsBeforeTheActionImage()
+        Using panel As New GroupPanel With {.Title = New String("W"c, 40), .Size = New Size(200, 120), .WithAction = True, .ActionImage = New Bitmap(16, 16)}
+            Using bmp = Draw(panel)
+                Assert.Equal(0, Enumerable.Range(160, 20).Count(Function(x) Enumerable.Range(2, 16).Any(Function(y) bmp.GetPixel(x, y).R < 128)))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ShadowPanel_PaintsBodyAndShadow()
         Using panel As New ShadowPanel With {.Size = New Size(100, 80), .PanelColor = Color.Red, .ShadowColor = Color.Black,
                                              .ShadowStyle = ShadowPanel.ShadowStyles.Dropped, .ShadowDepth = 5}

@@ -70,6 +70,13 @@ Public Class DynamicPrefabsTests
     End Sub
 
     <Fact>
+    Public Sub DynamicStadium_ShowsOnlyItsCornerHandles()
+        Dim ds = InScene(New DynamicStadium(10, 20, 30, True))
+        Dim grips = ds.Children.Where(Function(c) TypeOf c Is Origin2D).ToDictionary(Function(c) c.Metadatas.Name)
+        Assert.Equal({False, True}, {grips("Face_XMax").Active, grips("Corner_XMaxYMaxZMax").Active})
+    End Sub
+
+    <Fact>
     Public Sub DynamicRevolvedSolids_FollowTheirRadiusAndHeightHandles()
         ' Handles: base centre, top centre, rim; the cylinder comes last.
         Dim dc = InScene(New DynamicCylinder(10, 2, True))
@@ -147,6 +154,14 @@ Public Class DynamicPrefabsTests
         Assert.True(sk.Completed)
         Assert.IsAssignableFrom(Of TelvaBex.EFIPLine)(sk.GetComponent(Of IGLDrawComponent)().IGLDraw)
         PrefabsTests.AssertBox(PrefabsTests.MeshBox(Extrusion(sk)), 0.000001, 0, 0, -5, 10, 6, 0)
+    End Sub
+
+    <Fact>
+    Public Sub Dynamic2DSketch_UndoKeepsTheFirstPoint()
+        Dim sk = Sketch(Dynamic2DSketch.SketchShape_e.Parallelogram, "0,0")
+        sk.RemoveLastPoint()
+        sk.RemoveLastPoint()
+        Assert.Single(sk.Children.OfType(Of Origin2D)())
     End Sub
 
     ''' <summary>

@@ -613,7 +613,7 @@ Public Class GroupPanel : Inherits Panel
                 ' expander.
                 m_ActionImageRect = New Rectangle(TextBounds.Right - (LocalActionImageToUse.Width) - 4, (m_TitleHeight - LocalActionImageToUse.Height) / 2 + 1, LocalActionImageToUse.Width, LocalActionImageToUse.Height)
                 e.Graphics.DrawImage(LocalActionImageToUse, m_ActionImageRect)
-                TextBounds.Width = TextBounds.Width + (m_ActionImageRect.X - 2 - TextBounds.X)
+                TextBounds.Width = m_ActionImageRect.X - 2 - TextBounds.X
             Else
                 m_ActionImageRect = System.Drawing.Rectangle.Empty
             End If

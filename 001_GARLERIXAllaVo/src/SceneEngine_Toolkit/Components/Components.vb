@@ -173,8 +173,7 @@ Public Class ViewPositionnedComponent
             ' axis.
             axisJ = TransformHelp.TransformVectFromSceneToParentSceneObject(axisJ, SceneObjectRef, 1).Normalized * -1
 
-            Dim axisK = TransformHelp.TransformVectFromSceneToParentSceneObject(SceneObjectRef.Scene.Ray.direction, SceneObjectRef, 1)
-            axisK = TransformHelp.TransformVectFromSceneToParentSceneObject(axisK, SceneObjectRef, 1).Normalized
+            Dim axisK = TransformHelp.TransformVectFromSceneToParentSceneObject(SceneObjectRef.Scene.Ray.direction, SceneObjectRef, 1).Normalized
 
             ' InitialPosition is read in view axes, not the parent's. (2, 3, 0) places the object
             ' 2 units along the view X and 3 along the negated view Y. These are parent units,

@@ -264,7 +264,7 @@ Namespace SceneEngine_Toolkit.Components
             ' drag does not tilt the constraint. The View cases use a plane facing the scene ray.
             Select Case Constraint
                 Case MovementConstraint_e.View_Translation, MovementConstraint_e.View_Rotation
-                    newPosition = Me.GetDragPositionOnPlane(Me.SceneObjectRef.Scene.Ray.direction)
+                    newPosition = Me.GetDragPositionOnPlane(TransformHelp.TransformVectFromSceneToParentSceneObject(Me.SceneObjectRef.Scene.Ray.direction, Me.SceneObjectRef, Me.ParentLevel + 2))
 
                 Case MovementConstraint_e.X_Translation
                     newPosition = Me.GetDragPositionAlongAxis(Me.m_startCoordSys.X)

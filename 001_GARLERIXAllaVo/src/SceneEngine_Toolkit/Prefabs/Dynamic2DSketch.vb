@@ -178,7 +178,7 @@ Partial Public Class Dynamic2DSketch
     ''' Undo assumes the last child is the scene object of the last manipulator.
     ''' </summary>
     Public Sub RemoveLastPoint()
-        If Not m_manipulators.Count = 0 Then
+        If m_manipulators.Count > 1 Then
             m_manipulators.RemoveAt(m_manipulators.Count - 1)
             Dim s As SceneObject = Me.Children(Me.Children.Count - 1)
             Me.RemoveChild(s, True)

@@ -8,7 +8,7 @@ Namespace SceneEngine_Toolkit.Prefabs
 
         Public Sub New(length As Double, width As Double, height As Double, Optional collidable As Boolean = False)
             MyBase.New(length, width, height, collidable)
-            m_References = ReferenceCube_e.Corners
+            References = ReferenceCube_e.Corners
 
             ' Swaps the base constructor's box for a stadium; the old child is removed first so
             ' only one mesh stays attached.
