@@ -255,6 +255,15 @@ namespace TelvaBex
 		void IEFIAttributList.Remove(int ID) { throw new NotSupportedException(); }
 		void IEFIAttributList.CopieVers(IEFIAttributList AttlDest) { throw new NotSupportedException(); }
 
+		/// <summary>
+		/// Frees the mesh: its vertices, facets and attributes are dropped.
+		/// </summary>
+		public virtual void Dispose()
+		{
+			Vider();
+			m_Attributs.Clear();
+		}
+
 		private void Vider()
 		{
 			m_Sommets.Clear();

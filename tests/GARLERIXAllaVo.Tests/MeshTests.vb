@@ -41,6 +41,12 @@ Public Class MeshTests
     End Sub
 
     <Fact>
+    Public Sub Tool2D_OutlinesTheToolAlongZ()
+        ' The body, 7 wide and 75 long, closed by a half circle about the base point.
+        PrefabsTests.AssertBox(PredefinedMeshModule.GetPrefabMesh(PredefinedMesh_e.Tool2D).box, 0.1, -3.5, 0, -3.5, 3.5, 0, 75)
+    End Sub
+
+    <Fact>
     Public Sub CircleAndAnnulus_FillTheirRadii()
         Dim disc = PredefinedMeshModule.GetPrefabMesh(PredefinedMesh_e.Circle2D).box
         ' Within the 0.1 the arcs are followed to.

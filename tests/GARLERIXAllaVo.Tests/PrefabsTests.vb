@@ -2,6 +2,7 @@ Imports GARLERIX.Eagle
 Imports GARLERIX.Eagle.SceneEngine
 Imports GARLERIX.AllaVo.SceneEngine_Toolkit.Components
 Imports GARLERIX.AllaVo.SceneEngine_Toolkit.Prefabs
+Imports GARLERIX.AllaVo.SceneEngine_Toolkit.PredefinedMeshes
 
 Public Class PrefabsTests
 
@@ -49,6 +50,8 @@ Public Class PrefabsTests
         Dim ring As New Ring2D(True)
         AssertBox(ring.GetComponent(Of PredefinedMeshComponent)().Box, 0, 0, 0, 0, 80, 80, 0)
         AssertBox(ColliderBox(ring), 0, 0, 0, 0, 80, 80, 0)
+        ring.GetComponent(Of PredefinedMeshComponent)().PredefinedMesh = PredefinedMesh_e.Circle2D
+        AssertBox(ring.GetComponent(Of PredefinedMeshComponent)().Box, 0, -6, -6, 0, 6, 6, 0)
         AssertBox(ColliderBox(New Wing2D(True)), 0, 0, 0, 0, 50, 50, 0)
 
         Dim ball As New GARLERIX.AllaVo.SceneEngine_Toolkit.Prefabs.Sphere(5, True)
@@ -58,6 +61,18 @@ Public Class PrefabsTests
         ' Length 100 between the centres of the half-circle ends of radius 20.
         Dim stadium As New Stadium(100, 40, 30, True)
         AssertBox(MeshBox(stadium), 0.1, -70, -20, -15, 70, 20, 15)
+    End Sub
+
+    <Fact>
+    Public Sub FlyoutToolbarButton_EachLookCarriesItsOwnSeparator()
+        Dim button As New ToolbarButton(New Bitmap(16, 16), True)
+        Dim separators As New List(Of Integer)
+        For look = 0 To 3
+            button.ChangeState(look)
+            separators.Add(DirectCast(DirectCast(button.GetComponent(Of IGLDrawComponent)().IGLDraw, ELVENOVueLib.EFIGLBitmap).Picture, Bitmap).GetPixel(20, 10).ToArgb())
+        Next
+        Dim borders = {System.Drawing.Color.FromArgb(64, 64, 65), System.Drawing.Color.FromArgb(159, 160, 162), System.Drawing.Color.FromArgb(121, 124, 127)}
+        Assert.Equal({0}.Concat(borders.Select(Function(c) c.ToArgb())), separators)
     End Sub
 
 End Class

@@ -173,7 +173,7 @@ Namespace SceneEngine_Toolkit.Prefabs
 
             If m_IsFlyoutCommand Then
                 For j = 1 To commandHeight - 2
-                    DrawStateBmap.SetPixel(m_CommandSize, j, _CheckedImageBorderColor)
+                    Bmap.SetPixel(m_CommandSize, j, _CheckedImageBorderColor)
                 Next
             End If
 
@@ -202,7 +202,7 @@ Namespace SceneEngine_Toolkit.Prefabs
 
             If m_IsFlyoutCommand Then
                 For j = 1 To commandHeight - 2
-                    DrawStateBmap.SetPixel(m_CommandSize, j, _UnderlineImageBorderColor)
+                    Bmap.SetPixel(m_CommandSize, j, _UnderlineImageBorderColor)
                 Next
             End If
 
@@ -241,7 +241,7 @@ Namespace SceneEngine_Toolkit.Prefabs
 
             If m_IsFlyoutCommand Then
                 For j = 1 To commandHeight - 2
-                    DrawStateBmap.SetPixel(m_CommandSize, j, _UnderlineCheckedImageBorderColor)
+                    Bmap.SetPixel(m_CommandSize, j, _UnderlineCheckedImageBorderColor)
                 Next
             End If
 

@@ -83,7 +83,7 @@ Public Class Tool2DFactory
 		cutMesh.FillPLine2D(pl)
 		cutMesh.Transform(New Double() {0, 1, 0, 0, 0, 1, 1, 0, 0, 0, 0, 0, 1, 0, 0, 0})
 		cutMesh.UseGLAcceleration = True
-		glm = New TelvaBex.EFIGLMeshAttributClass()
+		glm = New TelvaBex.EFIGLMeshAttribut()
 		' The material is set on cutMesh only, before FastAddMesh merges it into mesh; the body
 		' gets no material here.
 		glm.InitMaterial(New Double() {1, 0, 0, 0.4, 0.9, 0.1, 0, 0})
