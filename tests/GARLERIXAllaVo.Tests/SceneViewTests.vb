@@ -57,6 +57,26 @@ Public Class SceneViewTests
     End Sub
 
     <Fact>
+    Public Sub MouseMove_PicksThroughAGroupsBox()
+        Dim view As New SceneView()
+        ' A group's box is entered before its children and before what lies behind it.
+        Dim group As New SceneEngine.SceneObject()
+        group.CreateCollider(Of SceneEngine.BoxCollider)().AABB = New AxisAlignBox(-20, -5, -5, 20, 5, 5)
+        Dim child As New Box(4, 4, 4, True)
+        group.AddChild(child)
+        Dim behind As New Box(10, 10, 10, True)
+        behind.Transform.Position = New Vect(15, 0, -50)
+        view.Scene.Add(group, True)
+        view.Scene.Add(behind, True)
+
+        view.MouseMove(100, 100, Front)
+        Assert.Same(child, view.Scene.Hover.HoveredObject)
+        ' At x 15 the group's box holds no child: the box behind it is picked.
+        view.MouseMove(130, 100, Front)
+        Assert.Same(behind, view.Scene.Hover.HoveredObject)
+    End Sub
+
+    <Fact>
     Public Sub GetRayFromScreenCoordinates_LooksAlongTheViewThroughThePixel()
         Dim view As New SceneView()
         view.Scene.Add(New Box(4, 4, 4, True), True)

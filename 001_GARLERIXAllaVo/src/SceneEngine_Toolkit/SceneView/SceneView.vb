@@ -193,8 +193,6 @@ Namespace SceneEngine_Toolkit.SceneView
                 If Not collider.IsColliding(localRay, travel) OrElse travel > shortestTravel Then
                     Exit Function
                 End If
-                'Save the travel distance.
-                shortestTravel = travel
                 'If any children, iterate over them.
                 If sceneObj.Children.Count > 0 Then
                     ' A parent with children only yields a hit child, never itself; if no child
@@ -206,10 +204,11 @@ Namespace SceneEngine_Toolkit.SceneView
                         End If
                     Next
                 Else
-                    'Else return the collider object.
+                    'Else return the collider object and save the travel distance.
                     If (result Is Nothing) Then
                         result = sceneObj
                     End If
+                    shortestTravel = travel
                 End If
             End If
             Return result
