@@ -184,6 +184,19 @@ Public Class DynamicPrefabsTests
     End Sub
 
     <Fact>
+    Public Sub PlaneTransform_RingAndWingArePicked()
+        Dim view As New SceneView.SceneView()
+        Dim gizmo As New PlaneTransform(PlaneTransform.PlaneNormale.Z, 0, True)
+        view.Scene.Add(gizmo, True)
+        ' The view looks along Z; a screen point is a scene point.
+        Dim xform As Double() = {1, 0, 0, 0, 1, 0, 0, 0, 1, 0, 0, 0, 1, 0, 0, 0}
+        view.MouseMove(50, 50, xform)
+        Assert.Same(gizmo.Children(0), view.Scene.Hover.HoveredObject)
+        view.MouseMove(20, 20, xform)
+        Assert.Same(gizmo.Children(1), view.Scene.Hover.HoveredObject)
+    End Sub
+
+    <Fact>
     Public Sub AngularSlider_CursorTurnsTheObjectTwoLevelsAbove()
         Dim top = InScene(New SceneObject())
         Dim middle As New SceneObject()

@@ -63,12 +63,12 @@ Namespace SceneEngine_Toolkit.Prefabs
             ' boxes.
             If (collidable) Then
                 Dim collider = CreateCollider(Of BoxCollider)
-                Dim tmpBoxCollider As BoxCollider = Nothing
+                Dim tmpCollider As Collider = Nothing
 
                 For Each m_child In Children
-                    If (m_child.TryGetCollider(tmpBoxCollider)) Then
-                        Dim min = New Eagle.Vect(tmpBoxCollider.AABB.Xmin, tmpBoxCollider.AABB.Ymin, tmpBoxCollider.AABB.Zmin)
-                        Dim max = New Eagle.Vect(tmpBoxCollider.AABB.Xmax, tmpBoxCollider.AABB.Ymax, tmpBoxCollider.AABB.Zmax)
+                    If (m_child.TryGetCollider(tmpCollider)) Then
+                        Dim min = New Eagle.Vect(tmpCollider.BoundingBox.Xmin, tmpCollider.BoundingBox.Ymin, tmpCollider.BoundingBox.Zmin)
+                        Dim max = New Eagle.Vect(tmpCollider.BoundingBox.Xmax, tmpCollider.BoundingBox.Ymax, tmpCollider.BoundingBox.Zmax)
 
                         ' Brings each child's box corners out of the child's local frame before
                         ' they are merged into this object's box.
