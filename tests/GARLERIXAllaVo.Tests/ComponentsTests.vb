@@ -31,12 +31,14 @@ Public Class ComponentsTests
         triangle.Init(New Vect(0, 0, 0), New Vect(4, 0, 0), New Vect(0, 4, 0))
         Assert.Equal({True, True, False}, {Hits(triangle, 1, 1), Hits(triangle, 2, 2), Hits(triangle, 3, 2)})
         Assert.Equal(4, triangle.BoundingBox.YLength)
-        ' A polyline is picked within 0.0008 of one of its segments, inside its box.
+        ' A polyline is picked within 0.0008 of one of its segments, a straight one or past its ends too.
         Dim line As New Prefabs.Polyline(True) With {.Points = New List(Of Vect) From {New Vect(0, 0, 0), New Vect(4, 0, 0), New Vect(4, 4, 0)}}
         Dim travel As Double
         Assert.True(line.GetCollider().IsColliding(New Ray With {.origin = New Vect(3.9995, 2, 5), .direction = Down}, travel))
         Assert.Equal(5, travel, 2)
         Assert.Equal({True, False, False}, {Hits(line.GetCollider(), 2, 0.0007), Hits(line.GetCollider(), 2, 0.001), Hits(line.GetCollider(), 2, 2)})
+        Dim straight As New Prefabs.Polyline(True) With {.Points = New List(Of Vect) From {New Vect(0, 0, 0), New Vect(4, 0, 0)}}
+        Assert.Equal({True, True}, {Hits(straight.GetCollider(), 2, -0.0007), Hits(straight.GetCollider(), 4.0007, 0)})
     End Sub
 
     <Fact>

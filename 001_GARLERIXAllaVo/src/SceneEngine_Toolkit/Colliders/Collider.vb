@@ -188,7 +188,9 @@ Public Class PolylineCollider
     End Property
 
     Protected Overrides Function _isColliding(ray As Eagle.Ray, Optional ByRef out_travel As Double = 0) As Boolean
-        If Not Eagle.Collision.IsColliding(Me.BoundingBox, ray, out_travel) Then
+        ' Widened by the capsule radius below: a straight polyline's own box is flat.
+        Dim box = Me.BoundingBox
+        If Not Eagle.Collision.IsColliding(New Eagle.AxisAlignBox(box.Xmin - 0.0008, box.Ymin - 0.0008, box.Zmin - 0.0008, box.Xmax + 0.0008, box.Ymax + 0.0008, box.Zmax + 0.0008), ray, out_travel) Then
             Return False
         Else
             Dim pt_start, pt_end As Eagle.Vect
