@@ -39,6 +39,13 @@ Public Class ComponentsTests
         Assert.Equal({True, False, False}, {Hits(line.GetCollider(), 2, 0.0007), Hits(line.GetCollider(), 2, 0.001), Hits(line.GetCollider(), 2, 2)})
         Dim straight As New Prefabs.Polyline(True) With {.Points = New List(Of Vect) From {New Vect(0, 0, 0), New Vect(4, 0, 0)}}
         Assert.Equal({True, True}, {Hits(straight.GetCollider(), 2, -0.0007), Hits(straight.GetCollider(), 4.0007, 0)})
+        ' A mesh is picked by its box, here the 10 x 10 square at z = 0.
+        Dim square As New SceneObject
+        square.CreateComponent(Of CustomMeshComponent)().CustomMesh = MeshTests.TwoFaceSquare()
+        Dim mesh = square.CreateCollider(Of MeshCollider)()
+        mesh.Init()
+        Assert.True(mesh.IsColliding(New Ray With {.origin = New Vect(3, 7, 5), .direction = Down}, travel))
+        Assert.Equal(5, travel, 2)
     End Sub
 
     <Fact>

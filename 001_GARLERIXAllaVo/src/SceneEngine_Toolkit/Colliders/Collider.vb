@@ -161,7 +161,7 @@ Public Class MeshCollider
         Else
             With Me.SceneObjectRef.GetComponent(Of Eagle.SceneEngine.CustomMeshComponent)
             End With
-            Return False
+            Return True
         End If
     End Function
 
