@@ -1,7 +1,8 @@
 // Stand-in for the 3D view ActiveX control ELVENOVue3D, as its Windows Forms wrapper AxELVENOVueLib.AxELVENOVue3D
 // and the wrapper's event-argument classes. It renders nothing: it keeps the drawing objects registered with Add
-// and calls their TelvaBex.IGLDraw.Draw when it paints, raises MouseDownEvent, MouseUpEvent and MouseMoveEvent
-// from the mouse input on the control, and keeps the view transform that the orientation and zoom commands set.
+// and calls their TelvaBex.IGLDraw.Draw when it paints (its client area then the GL tool's viewport), raises
+// MouseDownEvent, MouseUpEvent and MouseMoveEvent from the mouse input on the control, and keeps the view transform
+// that the orientation and zoom commands set.
 //
 // XFormView is that transform in the 16-value layout of the geometry kernel and the scene engine: rotation 0-8 row
 // by row, translation 9-11, scale 12. A model point p shows at the pixel (x, y) = scale * R p + T, with x to the
@@ -139,6 +140,8 @@ namespace AxELVENOVueLib
         protected override void OnPaint(PaintEventArgs e)
         {
             base.OnPaint(e);
+            // The client area is the viewport the drawing objects read from the GL tool.
+            EFIGLToolManaged.CurrentViewPort = new[] { 0, 0, ClientSize.Width, ClientSize.Height };
             // A copy, as a drawing object may add or remove drawings while it draws.
             foreach (KeyValuePair<object, int> drawing in m_Drawings.ToArray())
                 ((IGLDraw)drawing.Key).Draw(0);
