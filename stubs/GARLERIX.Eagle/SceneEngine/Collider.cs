@@ -20,8 +20,8 @@ namespace GARLERIX.Eagle.SceneEngine
 
     public class BoxCollider : Collider
     {
-        /// <summary>Empty until set.</summary>
-        public AxisAlignBox AABB { get; set; } = AxisAlignBox.Empty;
+        /// <summary>The zero box at the object's origin until set.</summary>
+        public AxisAlignBox AABB { get; set; } = new AxisAlignBox(0, 0, 0, 0, 0, 0);
 
         public override AxisAlignBox BoundingBox => AABB;
 
