@@ -26,9 +26,20 @@ namespace GARLERIX.Eagle.SceneEngine
     /// <summary>Hover and selection state, set by the scene's Hover and Selection.</summary>
     public class SelectionComponent : Component
     {
+        private bool m_selected;
+
         public bool Hovered { get; internal set; }
 
-        public bool Selected { get; internal set; }
+        public bool Selected
+        {
+            get { return m_selected; }
+            internal set { m_selected = value; if (value) OnSelected(); }
+        }
+
+        /// <summary>Called when the object is selected (by a left click in the scene view).</summary>
+        protected virtual void OnSelected()
+        {
+        }
     }
 
     /// <summary>The materials the object is drawn with.</summary>
