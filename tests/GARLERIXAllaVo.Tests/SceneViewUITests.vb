@@ -86,6 +86,23 @@ Public Class SceneViewUITests
     End Sub
 
     <Fact>
+    Public Sub SceneViewUI_ZoomFitButtonOverABodyOnScreen_TakesTheClick()
+        Dim view As New PlayedView
+        Using Shown(view)
+            Dim ui As New SceneViewUI()
+            ui.Scene.Add(New Box(100, 100, 100, True), True)
+            ui.LinkSceneToView(view)
+            Dim small As New Box(10, 10, 10, True)
+            small.Transform.Position = New Vect(200, 0, 0)
+            ui.Scene.Add(small, True)
+            ui.RedrawAllViews()
+
+            view.Click(126 + 12, 22)
+            Assert.Equal(0.9 * 300 / 255, view.Scale, 9)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CornerButtonAndViewportPlacedObject_TakeTheirPlaceFromTheViewport()
         Dim view As New PlayedView
         Using Shown(view)
