@@ -309,12 +309,23 @@ namespace SWOODCAMTVLib
         }
 
         /// <summary>
-        /// Suppresses finalization of the event provider.
+        /// Unadvises the sinks left, releases the connection point and suppresses finalization of the event provider.
         /// </summary>
         public void Dispose()
         {
-            // Dispose only suppresses finalization. Sinks stay advised until each handler is
-            // removed through the event's remove accessor.
+            lock (this)
+            {
+                if ((m_ConnectionPoint != null))
+                {
+                    foreach (SWOODCAMTVLib._DSWOODCAMTVEvents_SinkHelper tmpSink in m_aEventSinkHelpers)
+                    {
+                        m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
+                    }
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                    m_ConnectionPoint = null;
+                    m_aEventSinkHelpers = null;
+                }
+            }
             System.GC.SuppressFinalize(this);
         }
     }

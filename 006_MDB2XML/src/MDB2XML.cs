@@ -9,11 +9,8 @@ namespace MDB2XML
 	{
 		public enum Provider_Type
 		{
-			/// <summary>
-			/// Both members have the value 0, so they compare equal.
-			/// </summary>
 			Microsoft_ACE_OLEDB_12 = 0,
-			Microsoft_Jet_OLEDB_4 = 0
+			Microsoft_Jet_OLEDB_4 = 1
 		}
 
 		public static bool Generate(string QueryString, string MDBSource, string XMLDestination, Provider_Type pProvider)
@@ -22,9 +19,7 @@ namespace MDB2XML
 			{
 				string text = null;
 				DataSet dataSet = null;
-				// Because both enum members are 0, this branch is taken for either value and the
-				// Jet 4.0 string is always built.
-				if (pProvider == Provider_Type.Microsoft_ACE_OLEDB_12)
+				if (pProvider == Provider_Type.Microsoft_Jet_OLEDB_4)
 				{
 					text = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + MDBSource + ";Persist Security Info=False";
 				}

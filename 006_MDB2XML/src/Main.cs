@@ -57,13 +57,17 @@ namespace MDB2XML
 						}
 						num++;
 					}
-					// Any exception, such as a missing query file, ends the run silently.
-					MDB2XML.Generate(text, text2, destination, MDB2XML.Provider_Type.Microsoft_ACE_OLEDB_12);
+					// A false result or any exception, such as a missing query file, ends the run with exit code 1.
+					if (!MDB2XML.Generate(text, text2, destination, MDB2XML.Provider_Type.Microsoft_ACE_OLEDB_12))
+					{
+						Environment.ExitCode = 1;
+					}
 				}
 			}
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
+				Environment.ExitCode = 1;
 				ProjectData.ClearProjectError();
 			}
 		}

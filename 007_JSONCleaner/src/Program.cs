@@ -67,9 +67,9 @@ namespace JSONCleaner
             var emptyBracket = new Regex(@"\[\s*{}\s*\]");
             content = emptyBracket.Replace(content, "[]");
 
-            // Remove Excess Space (2 or more spaces)
-            var spaceRegex = new Regex(@" {2,}");
-            content = spaceRegex.Replace(content, " ");
+            // Remove Excess Space (2 or more spaces), strings are kept as they are
+            var spaceRegex = new Regex(@"(""(?:[^""\\]|\\.)*"")| {2,}");
+            content = spaceRegex.Replace(content, match => match.Groups[1].Success ? match.Value : " ");
 
             // Replace lost Brackets
             var closingBracketRegex = new Regex(@"\}\s*,\s*\]");
@@ -81,8 +81,8 @@ namespace JSONCleaner
                 var emptyStringRegex = new Regex(@",\s*""\s*""");
                 content = emptyStringRegex.Replace(content, "");
 
-                var singleEmptyStringRegex = new Regex(@"\[""\]");
-                content = singleEmptyStringRegex.Replace(content, "");
+                var singleEmptyStringRegex = new Regex(@"\[""""\]");
+                content = singleEmptyStringRegex.Replace(content, "[]");
             }
 
             // Keep Line Breaks

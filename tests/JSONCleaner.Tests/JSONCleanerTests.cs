@@ -38,6 +38,7 @@ namespace JSONCleaner.Tests
         {
             var json = "{\n\t\"a\": [1, {}, []],\n\t\"b\": [{}],\n\t\"c\": [{\"x\":    1}, ],\n\t\"d\": [\"v\", \"\"]\n}";
             Assert.Equal("{\"a\": [1],\"b\": [],\"c\": [{\"x\": 1}],\"d\": [\"v\"]}", Clean(json));
+            Assert.Equal("{\"s\": \"a  \\\"  b\"}", Clean("{\"s\":   \"a  \\\"  b\"}"));
         }
 
         [Fact]

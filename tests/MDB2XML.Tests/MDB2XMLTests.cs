@@ -19,7 +19,7 @@ namespace MDB2XML.Tests
         }
 
         // Writes the query file, runs MDB2XML.exe under Mono with the given key prefix and returns the XML path
-        // (or null when no file was left).
+        // (or null when no file was left, which the exit code 1 reports).
         private static string Export(string query, string mdb, string xmlKey = "--xml", string dashes = "--")
         {
             var dir = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"));
@@ -36,7 +36,7 @@ namespace MDB2XML.Tests
             {
                 var error = process.StandardError.ReadToEnd();
                 Assert.True(process.WaitForExit(30000));
-                Assert.Equal(0, process.ExitCode);
+                Assert.Equal(File.Exists(xml) ? 0 : 1, process.ExitCode);
                 Assert.DoesNotContain("Exception", error);
             }
             return File.Exists(xml) ? xml : null;
