@@ -21,6 +21,8 @@ Public Class DragResizeTests
             form.Controls.AddRange({a, b})
             resizer.ContainerControl = form
             resizer.TargetControls("b") = False
+            ' The editor hands back the dictionary it was given.
+            resizer.TargetControls = resizer.TargetControls
             form.Show()
 
             a.Drag(New Point(20, 20), New Point(50, 30))
@@ -34,6 +36,19 @@ Public Class DragResizeTests
             b.Drag(New Point(20, 20), New Point(50, 30))
             Assert.Equal(New Rectangle(100, 10, 50, 40), b.Bounds)
             Assert.Equal("a=True b=False", String.Join(" ", resizer.TargetControls.Select(Function(t) t.Key & "=" & t.Value)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ControlDragResizer_DragsControlsOfAUserControl()
+        Using form As New Form(), host As New UserControl With {.Size = New Size(200, 100)}, resizer As New ControlDragResizer()
+            Dim a As New Handle With {.Name = "a", .Bounds = New Rectangle(10, 10, 50, 40)}
+            host.Controls.Add(a)
+            form.Controls.Add(host)
+            resizer.ContainerControl = host
+            form.Show()
+            a.Drag(New Point(20, 20), New Point(50, 30))
+            Assert.Equal(New Rectangle(40, 20, 50, 40), a.Bounds)
         End Using
     End Sub
 

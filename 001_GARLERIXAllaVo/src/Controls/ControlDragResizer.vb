@@ -105,14 +105,14 @@ Public Class ControlDragResizer
             Return _targetControls
         End Get
         Set(ByVal value As Dictionary(Of String, Boolean))
-            _targetControls.Clear()
+            If value IsNot _targetControls Then _targetControls.Clear()
             Try
                 UpdateContainer()
             Catch ex As Exception
                 'do nothing
             End Try
-            ' Stores the caller's instance itself; the Clear above acts on the previous
-            ' dictionary.
+            ' Stores the caller's instance itself; the Clear above acts only on a previous,
+            ' different dictionary.
             _targetControls = value
         End Set
     End Property
@@ -143,10 +143,9 @@ Public Class ControlDragResizer
                     Return
                 End If
                 _containerControl = value
-                ' Casting to Form throws for any other ContainerControl; the catch then leaves the
-                ' new container stored but with no Load, ControlAdded or ControlRemoved handlers
-                ' attached.
-                AddHandler CType(value, System.Windows.Forms.Form).Load, AddressOf OnLoad
+                ' A form or a user control starts the targeted controls when it loads.
+                If TypeOf value Is System.Windows.Forms.Form Then AddHandler CType(value, System.Windows.Forms.Form).Load, AddressOf OnLoad
+                If TypeOf value Is UserControl Then AddHandler CType(value, UserControl).Load, AddressOf OnLoad
                 AddHandler value.ControlAdded, AddressOf OnControlAdded
                 AddHandler value.ControlRemoved, AddressOf OnControlRemoved
             Catch ex As Exception
