@@ -74,6 +74,8 @@ Public Class ControlsTests
             panel.CanCollapse = False
             Assert.True(panel.CanExpand)
             Assert.Equal(120, panel.Height)
+            panel.ClickAt(50, 10)
+            Assert.Equal(GroupPanel.PanelState.Expand, panel.State)
         End Using
     End Sub
 

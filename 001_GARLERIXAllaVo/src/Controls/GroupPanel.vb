@@ -644,6 +644,7 @@ Public Class GroupPanel : Inherits Panel
         e.Graphics.DrawString(Me.Text, m_TitleFont, TextBrush, TextBounds, TextFormat)
         e.Graphics.ResetClip()
 
+        TextFormat.Dispose()
         TextBrush.Dispose()
     End Sub
 
@@ -656,8 +657,9 @@ Public Class GroupPanel : Inherits Panel
 
     ''' <summary>
     ''' The action icon is checked first, and a cancelling handler leaves the state unchanged. Only
-    ''' clicks inside the title bar toggle, and a collapsed panel that cannot expand stays
-    ''' collapsed. Exceptions, including those thrown by ActionClicked handlers, are swallowed.
+    ''' clicks inside the title bar toggle, a collapsed panel that cannot expand stays collapsed,
+    ''' and an expanded one that cannot collapse stays expanded. Exceptions, including those
+    ''' thrown by ActionClicked handlers, are swallowed.
     ''' </summary>
     Protected Overrides Sub OnClick(ByVal e As EventArgs)
         Try
@@ -675,7 +677,7 @@ Public Class GroupPanel : Inherits Panel
             If CancelStateChange Then Exit Sub
 
             ' Reads the fields rather than CanExpand and State, so the check has no side effects.
-            If Not m_Expendable And m_PanelState = PanelState.Collapse Then Exit Sub
+            If Not m_Expendable And m_PanelState = PanelState.Collapse Or Not m_Collapsable And m_PanelState = PanelState.Expand Then Exit Sub
 
             If (New System.Drawing.Rectangle(0, 0, Me.Width, m_TitleHeight)).Contains(PointToClient(MousePosition)) Then
                 If (State = PanelState.Collapse) Then
