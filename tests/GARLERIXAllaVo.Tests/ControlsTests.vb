@@ -92,11 +92,14 @@ Public Class ControlsTests
     Public Sub ShadowPanel_PaintsBodyAndShadow()
         Using panel As New ShadowPanel With {.Size = New Size(100, 80), .PanelColor = Color.Red, .ShadowColor = Color.Black,
                                              .ShadowStyle = ShadowPanel.ShadowStyles.Dropped, .ShadowDepth = 5}
+            Dim painted = 0
+            AddHandler panel.Paint, Sub(s, e) painted += 1
             Using bmp = Draw(panel)
                 Assert.Equal(Color.Red.ToArgb(), bmp.GetPixel(50, 35).ToArgb())
                 Dim shadow = bmp.GetPixel(50, 74)
                 Assert.True(shadow.A > 0 AndAlso shadow.R = shadow.G, "grey shadow below the body")
             End Using
+            Assert.Equal(1, painted)
         End Using
     End Sub
 

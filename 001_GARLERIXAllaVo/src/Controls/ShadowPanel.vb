@@ -232,7 +232,7 @@ Namespace Controls
             ''' </summary>
             Private _actionLists As DesignerActionListCollection
 
-            Private Sub New()
+            Public Sub New()
                 Me.AutoResizeHandles = True
             End Sub
 
@@ -334,10 +334,6 @@ Namespace Controls
                             "Dock",
                             "Dock:",
                             "Common Tasks", GetPropertyDescriptor(Me.Component, "Dock").Description),
-                        New DesignerActionPropertyItem(
-                            "PanelColor",
-                            "PanelColor:",
-                            "Common Tasks", GetPropertyDescriptor(Me.Component, "PanelColor").Description),
                         New DesignerActionPropertyItem(
                             "PanelColor",
                             "PanelColor:",
@@ -521,16 +517,15 @@ Namespace Controls
                         rect = New Rectangle(_shadowDepth, 0, Width - 2 * _shadowDepth, Height)
                 End Select
 
-                ' IIf is an ordinary function, so both path calls are evaluated and only one
-                ' result is kept. The extra True argument is passed only for Dropped. CShort
-                ' throws OverflowException for a radius above 32767, and the handler below turns
-                ' that into no shadow.
-                Dim drawF As Drawing2D.GraphicsPath =
-                        CType(IIf(_shadowStyle = ShadowStyles.Dropped,
-                                  RoundedRectangle.DrawRoundedRectanglePath(rect, CShort(_borderRadius), True),
-                                  RoundedRectangle.DrawRoundedRectanglePath(rect, CShort(_borderRadius))),
-                              Drawing2D.GraphicsPath)
-                Using brush As New PathGradientBrush(drawF)
+                ' The If operator builds only the path it keeps, which is disposed with the
+                ' brush. The extra True argument is passed only for Dropped. CShort throws
+                ' OverflowException for a radius above 32767, and the handler below turns that
+                ' into no shadow.
+                Using drawF As Drawing2D.GraphicsPath =
+                        If(_shadowStyle = ShadowStyles.Dropped,
+                           RoundedRectangle.DrawRoundedRectanglePath(rect, CShort(_borderRadius), True),
+                           RoundedRectangle.DrawRoundedRectanglePath(rect, CShort(_borderRadius))),
+                      brush As New PathGradientBrush(drawF)
                     brush.CenterPoint = New PointF(CSng(rect.Width / 2),
                                                    CSng(rect.Height / 2))
                     ' The centre colour fades to transparent at the path outline, which gives the
@@ -560,7 +555,7 @@ Namespace Controls
                     ' For example, a 289-wide rectangle with thickness 1 gives a 287-wide fill. A
                     ' thickness of 0 hides the border.
                     RoundedRectangle.DrawFilledRoundedRectangle(graphics, solidBrush, rectangle,
-                                CShort(_borderRadius))
+                                CShort(_borderRadius)).Dispose()
                 End Using
 
                 'Background
@@ -571,7 +566,7 @@ Namespace Controls
                 Using gradientBrush As LinearGradientBrush =
                           New LinearGradientBrush(rectangle, _startColor, _endColor, CType(GradientMode, LinearGradientMode))
                     RoundedRectangle.DrawFilledRoundedRectangle(graphics, gradientBrush, rectangle,
-                                CShort(_borderRadius))
+                                CShort(_borderRadius)).Dispose()
                 End Using
             Catch exception As Exception
             End Try
@@ -664,7 +659,7 @@ Namespace Controls
                                                                 .ForwardDiagonal)
                     solidBrush.Blend = blendTransform
                     RoundedRectangle.DrawFilledRoundedRectangle(graphics, solidBrush, edgeRectangle,
-                                CShort(_borderRadius))
+                                CShort(_borderRadius)).Dispose()
                 End Using
             Catch exception As Exception
             End Try
@@ -675,7 +670,7 @@ Namespace Controls
                 Using gradientBrush As LinearGradientBrush =
                           New LinearGradientBrush(rectangle, _startColor, _endColor, CType(GradientMode, LinearGradientMode))
                     RoundedRectangle.DrawFilledRoundedRectangle(graphics, gradientBrush, rectangle,
-                                CShort(_borderRadius))
+                                CShort(_borderRadius)).Dispose()
                 End Using
             Catch exception As Exception
             End Try
@@ -726,6 +721,7 @@ Namespace Controls
                 End Select
             Catch exception As Exception
             End Try
+            MyBase.OnPaint(e)
         End Sub
 #End Region
 
