@@ -10,6 +10,8 @@ Partial Class ViewCtrl(Of TViewModel As {ViewModel, New})
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
+            ' The view model can outlive this control, so it must stop calling back here.
+            If disposing AndAlso Me.ViewModel IsNot Nothing Then RemoveHandler Me.ViewModel.Validated, AddressOf Me.ViewModel_Validated
         Finally
             MyBase.Dispose(disposing)
         End Try
