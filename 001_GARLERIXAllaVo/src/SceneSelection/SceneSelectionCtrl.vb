@@ -274,10 +274,11 @@ Public Class SceneSelectionCtrl
 
     Private Sub pColor_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles pColor.Paint
         Dim g As System.Drawing.Graphics = e.Graphics
-        Dim borderPen As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(180, Byte), Integer), CType(CType(180, Byte), Integer), CType(CType(180, Byte), Integer)), 1)
-        ' Only the top and left edges are drawn, which joins the strip to the list border.
-        g.DrawLine(borderPen, 0, 0, pColor.Width, 0)
-        g.DrawLine(borderPen, 0, 0, 0, pColor.Height)
+        Using borderPen As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(180, Byte), Integer), CType(CType(180, Byte), Integer), CType(CType(180, Byte), Integer)), 1)
+            ' Only the top and left edges are drawn, which joins the strip to the list border.
+            g.DrawLine(borderPen, 0, 0, pColor.Width, 0)
+            g.DrawLine(borderPen, 0, 0, 0, pColor.Height)
+        End Using
     End Sub
 
     Private m_PanelExtend_InitialCaptureHeight As Integer = 0
