@@ -220,7 +220,8 @@ Public Class ControlDragResizer
         End Try
     End Sub
     ''' <summary>
-    ''' Any change to the container's children rebuilds the target list.
+    ''' Any change to the container's children looks up the container again; the target list takes
+    ''' in new children, with the choices already made, on its next read.
     ''' </summary>
     Private Sub OnControlRemoved(ByVal sender As Object, ByVal e As ControlEventArgs)
         UpdateContainer()
