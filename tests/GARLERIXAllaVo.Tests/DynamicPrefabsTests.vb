@@ -102,6 +102,32 @@ Public Class DynamicPrefabsTests
         PrefabsTests.AssertBox(PrefabsTests.ColliderBox(ds), 0.000001, -7, -7, -7, 7, 7, 7)
     End Sub
 
+    ''' <summary>Built without a collider (the default), each still follows its handles and centre.</summary>
+    <Fact>
+    Public Sub DynamicShapesWithoutCollider_FollowTheirHandles()
+        Dim db = InScene(New DynamicBox(10, 20, 30))
+        Dim face = db.Children.First(Function(c) c.Metadatas.Name = "Face_XMax")
+        Drag(face, New Vect(5, 0, 0), New Vect(8, 0, 0), Down)
+        db.Center = New Vect(1, 2, 3)
+        Assert.Equal(New Vect(7.5, 2, 3), face.Transform.Position)
+        db.XAxisDynamic = True
+        Drag(db.Children.OfType(Of DynamicLine)().First().Children(2), New Vect(7.5, 2, 3), New Vect(9.5, 2, 3), Down)
+        Assert.Equal(15.0, db.Length, 9)
+
+        Dim dc = InScene(New DynamicCylinder(10, 2))
+        Drag(dc.Children(2), New Vect(2, 0, -5), New Vect(3, 4, -5), Down)
+        dc.Center = New Vect(0, 0, 1)
+        Assert.Equal(New Vect(5, 0, -4), dc.Children(2).Transform.Position)
+
+        Dim cone = InScene(New DynamicCone(10, 2, 4))
+        Drag(cone.Children(3), New Vect(4, 0, 5), New Vect(6, 0, 5), Down)
+        PrefabsTests.AssertBox(PrefabsTests.MeshBox(cone.Children(4)), 0.1, -6, -6, -5, 6, 6, 5)
+
+        Dim ds = InScene(New DynamicSphere(5))
+        Drag(ds.Children(0), New Vect(0, 0, 0), New Vect(7, 0, 0), Down)
+        PrefabsTests.AssertBox(PrefabsTests.MeshBox(ds.Children(1)), 0.1, -7, -7, -7, 7, 7, 7)
+    End Sub
+
     <Fact>
     Public Sub DynamicPointShapes_FollowTheirPointHandles()
         Dim dl = InScene(New DynamicLine(New Vect(0, 0, 0), New Vect(10, 0, 0), True))

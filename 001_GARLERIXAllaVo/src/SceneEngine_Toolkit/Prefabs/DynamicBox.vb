@@ -250,9 +250,9 @@ Public Class DynamicBox
         End Get
         Set(ByVal Value As Vect)
             m_Box.Transform.Position = Value
-            ' Collider bounds are the box extents scaled by 1.25 and shifted to the new center.
+            ' Collider bounds, if any, are the box extents scaled by 1.25 and shifted to the new center.
             ' The handles are then moved by the same center.
-            DirectCast(Me.GetCollider(), BoxCollider).AABB = New AxisAlignBox(m_Box.XMin * 1.25 + m_Box.Transform.Position.x, _
+            If Me.GetCollider() IsNot Nothing Then DirectCast(Me.GetCollider(), BoxCollider).AABB = New AxisAlignBox(m_Box.XMin * 1.25 + m_Box.Transform.Position.x, _
              m_Box.YMin * 1.25 + m_Box.Transform.Position.y, m_Box.ZMin * 1.25 + m_Box.Transform.Position.z, _
              m_Box.XMax * 1.25 + m_Box.Transform.Position.x, m_Box.YMax _
              * 1.25 + m_Box.Transform.Position.y, m_Box.ZMax * 1.25 + m_Box.Transform.Position.z)
@@ -495,7 +495,7 @@ Public Class DynamicBox
             m_Box.Transform.Position = offset
 
 
-            DirectCast(Me.GetCollider(), BoxCollider).AABB = New AxisAlignBox(m_Box.XMin * 1.25 + m_Box.Transform.Position.x, m_Box.YMin * 1.25 + m_Box.Transform.Position.y, m_Box.ZMin * 1.25 + m_Box.Transform.Position.z, m_Box.XMax * 1.25 + m_Box.Transform.Position.x, m_Box.YMax * 1.25 + m_Box.Transform.Position.y, m_Box.ZMax * 1.25 + m_Box.Transform.Position.z)
+            If Me.GetCollider() IsNot Nothing Then DirectCast(Me.GetCollider(), BoxCollider).AABB = New AxisAlignBox(m_Box.XMin * 1.25 + m_Box.Transform.Position.x, m_Box.YMin * 1.25 + m_Box.Transform.Position.y, m_Box.ZMin * 1.25 + m_Box.Transform.Position.z, m_Box.XMax * 1.25 + m_Box.Transform.Position.x, m_Box.YMax * 1.25 + m_Box.Transform.Position.y, m_Box.ZMax * 1.25 + m_Box.Transform.Position.z)
 
             For Each stretcher In m_Strectchers
                 stretcher.Value.SceneObjectRef.Transform.Position = m_Box.Transform.Position + GetReferencePoint(stretcher.Key)
@@ -806,7 +806,7 @@ Public Class DynamicBox
 
         Dim coll As BoxCollider = Me.GetCollider()
         Dim lineColl As BoxCollider = sender.GetCollider()
-        coll.AABB = New AxisAlignBox(System.Math.Min(Me.m_Box.XMin, lineColl.AABB.Xmin) * 1.25 + Me.m_Box.Transform.Position.x,
+        If coll IsNot Nothing Then coll.AABB = New AxisAlignBox(System.Math.Min(Me.m_Box.XMin, lineColl.AABB.Xmin) * 1.25 + Me.m_Box.Transform.Position.x,
                                      System.Math.Min(Me.m_Box.YMin, lineColl.AABB.Ymin) * 1.25 + Me.m_Box.Transform.Position.y,
                                      System.Math.Min(Me.m_Box.ZMin, lineColl.AABB.Zmin) * 1.25 + Me.m_Box.Transform.Position.z,
                                      System.Math.Max(Me.m_Box.XMax, lineColl.AABB.Xmax) * 1.25 + Me.m_Box.Transform.Position.x,
@@ -822,7 +822,7 @@ Public Class DynamicBox
     Private Sub OnWidthChange(ByVal sender As DynamicLine, ByVal e As DynamicLine.DynamicLineEventArgs)
         m_Box.Width = e.Length
         m_Box.UpdateMesh()
-        DirectCast(Me.GetCollider(), BoxCollider).AABB = New AxisAlignBox(m_Box.XMin * 1.25 + m_Box.Transform.Position.x, m_Box.YMin * 1.25 + m_Box.Transform.Position.y, m_Box.ZMin * 1.25 + m_Box.Transform.Position.z, m_Box.XMax * 1.25 + m_Box.Transform.Position.x, m_Box.YMax * 1.25 + m_Box.Transform.Position.y, m_Box.ZMax * 1.25 + m_Box.Transform.Position.z)
+        If Me.GetCollider() IsNot Nothing Then DirectCast(Me.GetCollider(), BoxCollider).AABB = New AxisAlignBox(m_Box.XMin * 1.25 + m_Box.Transform.Position.x, m_Box.YMin * 1.25 + m_Box.Transform.Position.y, m_Box.ZMin * 1.25 + m_Box.Transform.Position.z, m_Box.XMax * 1.25 + m_Box.Transform.Position.x, m_Box.YMax * 1.25 + m_Box.Transform.Position.y, m_Box.ZMax * 1.25 + m_Box.Transform.Position.z)
         For Each reference In m_Strectchers
             reference.Value.SceneObjectRef.Transform.Position = m_Box.Transform.Position + GetReferencePoint(reference.Key)
         Next
@@ -831,7 +831,7 @@ Public Class DynamicBox
     Private Sub OnHeightChange(ByVal sender As DynamicLine, ByVal e As DynamicLine.DynamicLineEventArgs)
         m_Box.Height = e.Length
         m_Box.UpdateMesh()
-        DirectCast(Me.GetCollider(), BoxCollider).AABB = New AxisAlignBox(m_Box.XMin * 1.25 + m_Box.Transform.Position.x, m_Box.YMin * 1.25 + m_Box.Transform.Position.y, m_Box.ZMin * 1.25 + m_Box.Transform.Position.z, m_Box.XMax * 1.25 + m_Box.Transform.Position.x, m_Box.YMax * 1.25 + m_Box.Transform.Position.y, m_Box.ZMax * 1.25 + m_Box.Transform.Position.z)
+        If Me.GetCollider() IsNot Nothing Then DirectCast(Me.GetCollider(), BoxCollider).AABB = New AxisAlignBox(m_Box.XMin * 1.25 + m_Box.Transform.Position.x, m_Box.YMin * 1.25 + m_Box.Transform.Position.y, m_Box.ZMin * 1.25 + m_Box.Transform.Position.z, m_Box.XMax * 1.25 + m_Box.Transform.Position.x, m_Box.YMax * 1.25 + m_Box.Transform.Position.y, m_Box.ZMax * 1.25 + m_Box.Transform.Position.z)
         For Each reference In m_Strectchers
             reference.Value.SceneObjectRef.Transform.Position = m_Box.Transform.Position + GetReferencePoint(reference.Key)
         Next

@@ -215,7 +215,7 @@ Namespace SceneEngine_Toolkit.Prefabs
 				' The box is rebuilt tight around the cone: the larger radius in X and Y and half
 				' the height above and below its center, e.g. radii 2 and 3, height 10, cone at
 				' the origin give (-3, -3, -5) to (3, 3, 5).
-				collider.AABB = New AxisAlignBox(Me.m_Cone.Transform.Position.x - radiusMaxValue, Me.m_Cone.Transform.Position.y - radiusMaxValue, Me.m_Cone.Transform.Position.z - cone_height * 0.5, Me.m_Cone.Transform.Position.x + radiusMaxValue, Me.m_Cone.Transform.Position.y + radiusMaxValue, Me.m_Cone.Transform.Position.z + cone_height * 0.5)
+				If collider IsNot Nothing Then collider.AABB = New AxisAlignBox(Me.m_Cone.Transform.Position.x - radiusMaxValue, Me.m_Cone.Transform.Position.y - radiusMaxValue, Me.m_Cone.Transform.Position.z - cone_height * 0.5, Me.m_Cone.Transform.Position.x + radiusMaxValue, Me.m_Cone.Transform.Position.y + radiusMaxValue, Me.m_Cone.Transform.Position.z + cone_height * 0.5)
 			End If
 		End Sub
 

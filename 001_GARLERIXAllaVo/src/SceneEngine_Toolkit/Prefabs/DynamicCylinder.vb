@@ -81,7 +81,7 @@ Namespace SceneEngine_Toolkit.Prefabs
 
                 ' This reads the position that was just assigned, so it must come after the
                 ' cylinder is moved.
-                DirectCast(Me.GetCollider(), BoxCollider).AABB = New AxisAlignBox(
+                If Me.GetCollider() IsNot Nothing Then DirectCast(Me.GetCollider(), BoxCollider).AABB = New AxisAlignBox(
                     Me.m_Cylinder.Transform.Position.x - Me.m_Cylinder.Radius,
                     Me.m_Cylinder.Transform.Position.y - Me.m_Cylinder.Radius,
                     Me.m_Cylinder.Transform.Position.z - Me.m_Cylinder.Height * 0.5,
@@ -233,7 +233,7 @@ Namespace SceneEngine_Toolkit.Prefabs
 
                 ' The collider tightly fits the new size. It is looser than the box made in the
                 ' constructor.
-                DirectCast(Me.GetCollider(), BoxCollider).AABB = New AxisAlignBox(
+                If Me.GetCollider() IsNot Nothing Then DirectCast(Me.GetCollider(), BoxCollider).AABB = New AxisAlignBox(
                     Me.m_Cylinder.Transform.Position.x - radius,
                     Me.m_Cylinder.Transform.Position.y - radius,
                     Me.m_Cylinder.Transform.Position.z - height * 0.5,

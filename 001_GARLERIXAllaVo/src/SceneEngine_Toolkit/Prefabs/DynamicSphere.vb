@@ -100,7 +100,7 @@ Namespace SceneEngine_Toolkit.Prefabs
 
                 ' Cube of half-size r around the sphere's centre. A centre at (1, 0, 0) with r = 2
                 ' gives (-1, -2, -2) to (3, 2, 2).
-                DirectCast(GetCollider(), Eagle.SceneEngine.BoxCollider).AABB = New Eagle.AxisAlignBox(m_Sphere.Transform.Position.x - r, m_Sphere.Transform.Position.y - r, m_Sphere.Transform.Position.z - r,
+                If GetCollider() IsNot Nothing Then DirectCast(GetCollider(), Eagle.SceneEngine.BoxCollider).AABB = New Eagle.AxisAlignBox(m_Sphere.Transform.Position.x - r, m_Sphere.Transform.Position.y - r, m_Sphere.Transform.Position.z - r,
                                                                                                      m_Sphere.Transform.Position.x + r, m_Sphere.Transform.Position.y + r, m_Sphere.Transform.Position.z + r)
             End If
 
