@@ -129,6 +129,15 @@ Public Class DynamicPrefabsTests
     End Sub
 
     <Fact>
+    Public Sub DynamicCylinder_BaseHandleCarriesTheTopHandle()
+        Dim dc = InScene(New DynamicCylinder(10, 2, True))
+        Drag(dc.Children(0), New Vect(0, 0, -5), New Vect(0, 0, -7), Across)
+        Assert.Equal(New Vect(0, 0, 3), dc.Children(1).Transform.Position)
+        Drag(dc.Children(1), New Vect(0, 0, 3), New Vect(0, 0, 5), Across)
+        Assert.Equal(12.0, PrefabsTests.ColliderBox(dc).ZLength, 9)
+    End Sub
+
+    <Fact>
     Public Sub DynamicPointShapes_FollowTheirPointHandles()
         Dim dl = InScene(New DynamicLine(New Vect(0, 0, 0), New Vect(10, 0, 0), True))
         Dim lengths As New List(Of Double)

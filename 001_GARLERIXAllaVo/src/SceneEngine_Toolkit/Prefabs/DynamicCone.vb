@@ -179,7 +179,7 @@ Namespace SceneEngine_Toolkit.Prefabs
 						cone_height = (sender.Transform.Position - other_ref).Norm
 						' Places the cone midway between the center handles, e.g. CenterMin at z =
 						' -3 with height 8 puts the cone at z = 1.
-						Me.m_Cone.Transform.Position = sender.Transform.Position + New Vect(0, 0, cone_height * 0.5)
+						Me.m_Cone.Transform.Position = (sender.Transform.Position + other_ref) / 2.0
 						' other_ref is reused as the projection result that the next line writes
 						' back, so the radius handle moves onto the Z plane of the dragged center
 						' handle and stays level with that end of the cone.
@@ -188,7 +188,7 @@ Namespace SceneEngine_Toolkit.Prefabs
 					Case ConeReferencePoint.CenterMax
 						other_ref = Me.m_Strectchers(ConeReferencePoint.CenterMin).Transform.Position
 						cone_height = (sender.Transform.Position - other_ref).Norm
-						Me.m_Cone.Transform.Position = sender.Transform.Position - New Vect(0, 0, cone_height * 0.5)
+						Me.m_Cone.Transform.Position = (sender.Transform.Position + other_ref) / 2.0
 						Intersection.ProjectionPointOnPlane(Me.m_Strectchers(ConeReferencePoint.RadiusMax).Transform.Position, Vect.UnitZ, sender.Transform.Position, other_ref)
 						Me.m_Strectchers(ConeReferencePoint.RadiusMax).Transform.Position = other_ref
 					Case ConeReferencePoint.RadiusMin

@@ -207,6 +207,7 @@ Namespace SceneEngine_Toolkit.Prefabs
                           )
 
                         Me.m_Strectchers(CylinderReferencePoint.Radius).Transform.Position = Me.m_Cylinder.Transform.Position + d
+                        Me.m_Strectchers(CylinderReferencePoint.CenterMax).Transform.Position = sender.Transform.Position + New Vect(0, 0, Me.m_Cylinder.Height)
 
                     Case CylinderReferencePoint.CenterMax
                         Point = Me.m_Strectchers(CylinderReferencePoint.CenterMin).Transform.Position
@@ -214,7 +215,7 @@ Namespace SceneEngine_Toolkit.Prefabs
                         ' example, base at z=0 and top dragged to z=6 give height 6 and a centre
                         ' at z=3.
                         height = (sender.Transform.Position - Point).Norm
-                        Me.m_Cylinder.Transform.Position = sender.Transform.Position - New Vect(0, 0, height * 0.5)
+                        Me.m_Cylinder.Transform.Position = (sender.Transform.Position + Point) / 2.0
 
                     Case CylinderReferencePoint.Radius
                         ' The rim handle is limited to the XY plane, so its distance from the base
