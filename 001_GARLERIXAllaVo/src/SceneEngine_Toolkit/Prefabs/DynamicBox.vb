@@ -93,11 +93,11 @@ Public Class DynamicBox
         End Set
     End Property
 
-    Public Property FixationType() As FixedPointMode_e
+    Public Property FixationType() As FixationType_e
         Get
             Return m_FixationType
         End Get
-        Set(ByVal Value As FixedPointMode_e)
+        Set(ByVal Value As FixationType_e)
             ' The mask depends on the fixation type, so it is rebuilt before constraints and
             ' colors are refreshed.
             If Value <> m_FixationType Then
