@@ -56,15 +56,15 @@ Namespace SceneEngine_Toolkit.Prefabs
         End Sub
 
         ''' <summary>
-        ''' This reads the collider's bounds. The constructor adds a box collider only when
-        ''' collidable is True.
+        ''' This reads the mesh's box, which a collidable mesh's collider also takes at
+        ''' construction.
         ''' </summary>
         Public Function GetZMin() As Double
-            Return GetCollider().BoundingBox.Zmin
+            Return CType(m_mesh, IGLDraw).getBox().zmin
         End Function
 
         Public Function GetZMax() As Double
-            Return GetCollider().BoundingBox.Zmax
+            Return CType(m_mesh, IGLDraw).getBox().zmax
         End Function
         Public Function GetNumFaces() As Integer
             Return m_mesh.NumFaces()
