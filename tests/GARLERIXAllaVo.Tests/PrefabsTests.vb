@@ -36,6 +36,8 @@ Public Class PrefabsTests
         Dim rect As New Rectangle(100, 40, True)
         AssertBox(MeshBox(rect), 0.000001, -50, -20, 0, 50, 20, 0)
         AssertBox(ColliderBox(rect), 0, -50, -20, 0, 50, 20, 0)
+        rect.UpdateMesh(10.5, 4)
+        AssertBox(MeshBox(rect), 0.000001, -5.25, -2, 0, 5.25, 2, 0)
 
         ' A hexagon of side 10: circumradius 10, flat side at the bottom (y = -10 sin 60°).
         Dim hexagon As New RegularPolygon(6, 10, True)

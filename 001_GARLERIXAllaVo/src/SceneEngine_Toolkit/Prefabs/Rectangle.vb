@@ -131,7 +131,7 @@ Namespace SceneEngine_Toolkit.Prefabs
         ''' Only the mesh is replaced. The materials and the collider box set in the constructor
         ''' stay as they were. Nothing happens if there is no mesh component.
         ''' </summary>
-        Public Sub UpdateMesh(XLength As Integer, YLength As Double)
+        Public Sub UpdateMesh(XLength As Double, YLength As Double)
             Dim meshComp = GetComponent(Of CustomMeshComponent)(0)
             If meshComp IsNot Nothing Then
                 meshComp.CustomMesh = CreateMesh(XLength, YLength)
