@@ -253,7 +253,7 @@ Public Class DynamicPrefabsTests
         Dim slider As New AngularSlider()
         top.AddChild(middle)
         middle.AddChild(slider)
-        PrefabsTests.AssertBox(PrefabsTests.ColliderBox(slider), 0, -100, -100, 0, 100, 100, 0)
+        PrefabsTests.AssertBox(PrefabsTests.ColliderBox(slider), 0, -50, 0, 0, 50, 50, 0)
         Dim arrows = slider.Children(0).Children.OfType(Of Arrow2D_RectangularBase)().ToList()
         Assert.Same(ColorsMgr.InclusionMesh, arrows(0).Material)
         Assert.Same(ColorsMgr.ExclusionMesh2D, arrows(1).Material2D)

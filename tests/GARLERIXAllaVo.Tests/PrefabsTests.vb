@@ -55,6 +55,9 @@ Public Class PrefabsTests
         ring.GetComponent(Of PredefinedMeshComponent)().PredefinedMesh = PredefinedMesh_e.Circle2D
         AssertBox(ring.GetComponent(Of PredefinedMeshComponent)().Box, 0, -6, -6, 0, 6, 6, 0)
         AssertBox(ColliderBox(New Wing2D(True)), 0, 0, 0, 0, 50, 50, 0)
+        ' The half disc's arc runs on the +y side of its diameter.
+        AssertBox(PredefinedMeshModule.GetPrefabMesh(PredefinedMesh_e.SemiCircle2D).box, 0.1, -50, 0, 0, 50, 50, 0)
+        AssertBox(PredefinedMeshModule.GetPrefabMeshBox(PredefinedMesh_e.SemiCircle2D), 0, -50, 0, 0, 50, 50, 0)
 
         Dim ball As New GARLERIX.AllaVo.SceneEngine_Toolkit.Prefabs.Sphere(5, True)
         AssertBox(MeshBox(ball), 0.1, -5, -5, -5, 5, 5, 5)

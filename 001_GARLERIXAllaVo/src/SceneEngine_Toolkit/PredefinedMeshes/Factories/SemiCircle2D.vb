@@ -16,10 +16,10 @@ Public Class SemiCircle2D
 #Region "METHODS"
 
 	''' <summary>
-	''' The box spans 2·Radius (±100) each way around the origin, flat at z = 0.
+	''' The box spans ±Radius in x and 0 to Radius in y, where the arc runs, flat at z = 0.
 	''' </summary>
 	Protected Overrides Function CreateBox() As AxisAlignBox
-		Return New AxisAlignBox(-Radius * 2, -Radius * 2, 0, Radius * 2, Radius * 2, 0)
+		Return New AxisAlignBox(-Radius, 0, 0, Radius, Radius, 0)
 	End Function
 
 	Protected Overrides Function CreateMesh() As TelvaBex.ELVENOMesh
