@@ -40,7 +40,7 @@ Namespace SceneEngine_Toolkit.Prefabs
             'If collidable is activated: add box collider
             If collidable Then
                 CreateComponent(Of SelectionComponent)()
-                ' The picking box is the predefined mesh's box: x ±7, y 0 and z 0 to 55.
+                ' The picking box is the predefined mesh's box: x ±10, y 0 and z 0 to 55.
                 CreateCollider(Of BoxCollider)().AABB = meshComp.Box
             End If
         End Sub

@@ -24,7 +24,7 @@ Public Class Arrow2DFactory
 	''' Along z the box spans OffsetBase to tube plus head, which is 0 to 55.
 	''' </summary>
 	Protected Overrides Function CreateBox() As AxisAlignBox
-		Return New AxisAlignBox(-TubeWidth, 0, OffsetBase, TubeWidth, 0, OffsetBase + TubeLength + HeadLength)
+		Return New AxisAlignBox(-HeadWidth / 2, 0, OffsetBase, HeadWidth / 2, 0, OffsetBase + TubeLength + HeadLength)
 	End Function
 
 	Protected Overrides Function CreateMesh() As TelvaBex.ELVENOMesh
