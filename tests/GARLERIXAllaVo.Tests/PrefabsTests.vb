@@ -36,6 +36,8 @@ Public Class PrefabsTests
         Dim rect As New Rectangle(100, 40, True)
         AssertBox(MeshBox(rect), 0.000001, -50, -20, 0, 50, 20, 0)
         AssertBox(ColliderBox(rect), 0, -50, -20, 0, 50, 20, 0)
+        rect.UpdateMesh(10.5, 4)
+        AssertBox(MeshBox(rect), 0.000001, -5.25, -2, 0, 5.25, 2, 0)
 
         ' A hexagon of side 10: circumradius 10, flat side at the bottom (y = -10 sin 60°).
         Dim hexagon As New RegularPolygon(6, 10, True)
@@ -53,6 +55,9 @@ Public Class PrefabsTests
         ring.GetComponent(Of PredefinedMeshComponent)().PredefinedMesh = PredefinedMesh_e.Circle2D
         AssertBox(ring.GetComponent(Of PredefinedMeshComponent)().Box, 0, -6, -6, 0, 6, 6, 0)
         AssertBox(ColliderBox(New Wing2D(True)), 0, 0, 0, 0, 50, 50, 0)
+        ' The half disc's arc runs on the +y side of its diameter.
+        AssertBox(PredefinedMeshModule.GetPrefabMesh(PredefinedMesh_e.SemiCircle2D).box, 0.1, -50, 0, 0, 50, 50, 0)
+        AssertBox(PredefinedMeshModule.GetPrefabMeshBox(PredefinedMesh_e.SemiCircle2D), 0, -50, 0, 0, 50, 50, 0)
 
         Dim ball As New GARLERIX.AllaVo.SceneEngine_Toolkit.Prefabs.Sphere(5, True)
         AssertBox(MeshBox(ball), 0.1, -5, -5, -5, 5, 5, 5)
