@@ -193,7 +193,11 @@ Public Class ComponentsTests
         view.MouseDown(0, 0, MouseButton_e.LEFT)
         click.Invoke(MouseButton_e.RIGHT)
         click.Invoke(MouseButton_e.MIDDLE)
-        Assert.Equal({"left FRONT", "right "}, calls)
+        ' Untagged, the middle action gets no name.
+        click.MiddleClickAction = Sub(s, tag) calls.Add("middle " & (tag Is Nothing))
+        button.Tag = Nothing
+        click.Invoke(MouseButton_e.MIDDLE)
+        Assert.Equal({"left FRONT", "right ", "middle True"}, calls)
     End Sub
 
     <Fact>

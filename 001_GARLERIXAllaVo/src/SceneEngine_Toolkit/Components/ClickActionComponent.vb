@@ -25,7 +25,7 @@ Namespace SceneEngine_Toolkit.Components
                 Case MouseButton_e.RIGHT
                     RightClickAction?.Invoke(Me, "")
                 Case MouseButton_e.MIDDLE
-                    MiddleClickAction?.Invoke(Me, SceneObjectRef.Tag.Name)
+                    MiddleClickAction?.Invoke(Me, SceneObjectRef.Tag?.Name)
             End Select
             Return
         End Sub
