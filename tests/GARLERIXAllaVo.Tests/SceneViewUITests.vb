@@ -122,6 +122,10 @@ Public Class SceneViewUITests
             Assert.Equal(New Point(300 - 16 - 20, 16 + 20), corner.GetComponent(Of ViewPortPositionnedComponent)().ViewportPosition)
             Assert.Equal(New Point(135, 200 - 10 - 10), placed.ViewportPosition)
             Assert.Equal(New Point(135, 180), view.Pixel(marker.Transform.Position))
+            ' Placed left, the marker's left edge keeps 10 from the left edge.
+            placed.HorizontalAlignment = ViewPortPositionnedComponent.Alignment_e.Left
+            scene.RedrawAllViews()
+            Assert.Equal(New Point(10, 180), placed.ViewportPosition)
         End Using
     End Sub
 

@@ -69,8 +69,8 @@ Namespace SceneEngine_Toolkit.Components
                     origin.x = (checkx - width) / 2
 
                 Case Alignment_e.Left
-                    ' Example: width 100 and BorderOffset 10 give x = 110.
-                    origin.x = width + BorderOffset
+                    ' Example: BorderOffset 10 gives x = 10, whatever the width.
+                    origin.x = BorderOffset
 
                 Case Alignment_e.Right
                     origin.x = checkx - width - BorderOffset
