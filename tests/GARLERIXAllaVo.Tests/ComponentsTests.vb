@@ -129,6 +129,11 @@ Public Class ComponentsTests
         oriented.CreateComponent(Of ViewOrientedComponent)()
         oriented.CreateComponent(Of ViewPositionnedComponent)().InitialPosition = New Vect(2, 3, 0)
         view.Scene.Add(oriented, False)
+        Dim facing As New SceneObject
+        Dim facingY = facing.CreateComponent(Of ViewOrientedComponent)()
+        facingY.FixedAxis = ViewOrientedComponent.AxisOriented_e.Y
+        facingY.OrientedAxis = ViewOrientedComponent.AxisOriented_e.Y
+        view.Scene.Add(facing, False)
 
         ' The view looks along Z with a scale of 4.
         Dim xform As Double() = {1, 0, 0, 0, 1, 0, 0, 0, 1, 0, 0, 0, 4, 0, 0, 0}
@@ -143,6 +148,8 @@ Public Class ComponentsTests
         ' Z turned toward the camera about the fixed X; placed 2 along the view's X and 3 against its Y.
         Assert.True(oriented.Transform.Z.Distance(Down) < 0.000001 AndAlso oriented.Transform.X.Distance(Vect.UnitX) < 0.000001)
         Assert.Equal(New Vect(2, -3, 0), oriented.Transform.Position)
+        ' Y toward the camera, Z along the view's Y.
+        Assert.True(facing.Transform.Y.Distance(Down) < 0.000001 AndAlso facing.Transform.Z.Distance(Vect.UnitY) < 0.000001)
     End Sub
 
     <Fact>

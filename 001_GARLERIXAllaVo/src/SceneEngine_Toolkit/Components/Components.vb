@@ -438,7 +438,7 @@ Public Class ViewOrientedComponent
             Case AxisOriented_e.X
                 orthoAxis = Vect.UnitY
             Case AxisOriented_e.Y
-                orthoAxis = Vect.UnitZ
+                orthoAxis = Vect.UnitY
             Case AxisOriented_e.Z
                 orthoAxis = Vect.UnitX
         End Select
@@ -447,8 +447,9 @@ Public Class ViewOrientedComponent
         Select Case OrientedAxis
             Case AxisOriented_e.X
                 ' There are two steps. The oriented axis first faces the camera, then the next
-                ' axis in X, Y, Z, X order turns to match the view axis of the same name. With
-                ' Oriented Z, for example, Z ends toward the camera and X along the view X.
+                ' axis in X, Y, Z, X order turns onto a view axis across the view: Y onto the view
+                ' Y, Z onto the view Y, X onto the view X. With Oriented Z, for example, Z ends
+                ' toward the camera and X along the view X.
                 Transform.Rotate(Quaternion.RotationBetween(Transform.X, newAxis))
                 Transform.Rotate(Quaternion.RotationBetween(Transform.Y, orthoAxis.Normalize))
             Case AxisOriented_e.Y
