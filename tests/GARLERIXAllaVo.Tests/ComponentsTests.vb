@@ -72,6 +72,11 @@ Public Class ComponentsTests
         manipulator.SetDragPosition()
         Assert.True(handle.Transform.Position.Distance(New Vect(3, 0, 0)) < 0.000001, handle.Transform.Position.ToString())
         Assert.Equal(handle.Transform.Position, dragged)
+        ' A handler that cancels the movement keeps the handle where it was.
+        AddHandler manipulator.OnDrag, Sub(s, e) e.CancelMovement = True
+        view.Scene.Ray = New Ray With {.origin = New Vect(15, 9, 5), .direction = Down}
+        manipulator.SetDragPosition()
+        Assert.True(handle.Transform.Position.Distance(New Vect(3, 0, 0)) < 0.000001, handle.Transform.Position.ToString())
         manipulator.EndDrag()
         Assert.False(manipulator.InDrag)
     End Sub

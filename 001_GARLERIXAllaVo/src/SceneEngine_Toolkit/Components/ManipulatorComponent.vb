@@ -229,6 +229,8 @@ Namespace SceneEngine_Toolkit.Components
         ''' </summary>
         Public Sub SetDragTranslation()
             Dim parent As TransformComponent = GetParentTransform()
+            Dim target As TransformComponent = If(MoveParent, parent, SceneObjectRef.Transform)
+            Dim oldPosition As Vect = target.Position
 
             If MoveParent Then
                 ' The target ancestor itself is placed at the constrained point minus the grab
@@ -249,6 +251,12 @@ Namespace SceneEngine_Toolkit.Components
             Dim e As New ManipulatorEventArgs With {.Position = Me.SceneObjectRef.Transform.Position}
 
             RaiseEvent OnDrag(Me, e)
+
+            ' A handler that sets CancelMovement puts the target back where it was.
+            If e.CancelMovement Then
+                target.Position = oldPosition
+                parent.Sys.ResetCache()
+            End If
 
         End Sub
 
