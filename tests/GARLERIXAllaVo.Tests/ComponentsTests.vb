@@ -108,6 +108,13 @@ Public Class ComponentsTests
         view.Scene.Ray = New Ray With {.origin = New Vect(-3, 0, 5), .direction = Down}
         manipulator.SetDragPosition()
         Assert.True(parent.Transform.X.Distance(Vect.UnitY) < 0.000001)
+
+        ' About a custom axis, here Z, the cursor a quarter the other way turns the parent back a quarter.
+        manipulator.Constraint = ManipulatorComponent.MovementConstraint_e.Custom_Rotation
+        manipulator.CustomConstraint = Vect.UnitZ
+        view.Scene.Ray = New Ray With {.origin = New Vect(0, -2, 5), .direction = Down}
+        manipulator.SetDragPosition()
+        Assert.True(parent.Transform.X.Distance(New Vect(0, -1, 0)) < 0.000001, parent.Transform.X.ToString())
     End Sub
 
     <Fact>

@@ -295,10 +295,10 @@ Namespace SceneEngine_Toolkit.Components
                 Case MovementConstraint_e.XY_Translation, MovementConstraint_e.Z_Rotation, MovementConstraint_e.Z_RotationAndTranslation
                     newPosition = Me.GetDragPositionOnPlane(Me.m_startCoordSys.Z)
 
-                Case MovementConstraint_e.CustomPlane
+                Case MovementConstraint_e.CustomPlane, MovementConstraint_e.Custom_Rotation
                     newPosition = Me.GetDragPositionOnPlane(Me.CustomConstraint)
                 Case Else
-                    ' Cases not listed (None, Custom_Rotation) give the origin (0,0,0).
+                    ' Cases not listed (None) give the origin (0,0,0).
                     newPosition = New Vect(0.0, 0.0, 0.0)
 
             End Select
