@@ -118,6 +118,23 @@ Public Class ComponentsTests
     End Sub
 
     <Fact>
+    Public Sub ManipulatorComponent_TurnsAHandleWithoutParentAboutItsOwnOrigin()
+        Dim view As New SceneView
+        Dim handle As New SceneObject
+        handle.Transform.Position = New Vect(10, 0, 0)
+        view.Scene.Add(handle, False)
+        Dim manipulator = handle.CreateComponent(Of ManipulatorComponent)()
+        manipulator.Constraint = ManipulatorComponent.MovementConstraint_e.Z_Rotation
+
+        ' Grabbed 5 along Y from its origin, then dragged 5 along -X from it: a quarter turn.
+        view.Scene.Ray = New Ray With {.origin = New Vect(10, 5, 5), .direction = Down}
+        manipulator.StartDrag()
+        view.Scene.Ray = New Ray With {.origin = New Vect(5, 0, 5), .direction = Down}
+        manipulator.SetDragPosition()
+        Assert.True(handle.Transform.X.Distance(Vect.UnitY) < 0.000001, handle.Transform.X.ToString())
+    End Sub
+
+    <Fact>
     Public Sub ViewComponents_UpdateOnEachDraw()
         Dim view As New SceneView
         Dim root As New SceneObject

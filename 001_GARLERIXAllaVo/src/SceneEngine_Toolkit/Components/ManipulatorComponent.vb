@@ -162,7 +162,7 @@ Namespace SceneEngine_Toolkit.Components
             ' must be set before GetDragTranslation is called below.
             Me.m_startCoordSys = parent.Sys.Copie()
 
-            Dim parentPosition As Vect
+            Dim parentPosition As Vect = Me.m_startCoordSys.Origin
 
             If MoveParent Then
                 ' Init coordinates system to the targeted parent
