@@ -32,7 +32,7 @@ Namespace SceneEngine_Toolkit.Prefabs
             Dim collider = DirectCast(GetCollider(), BoxCollider)
             button.Transform.Position = New Vect(collider.AABB.Xmax, 0, 0)
             collider.AABB = New AxisAlignBox(0, 0, 0, collider.AABB.Xmax + button.Size.Width, Math.Max(collider.AABB.Ymax, button.Size.Height), 0)
-
+            Return True
         End Function
 
         Public Function GetViewportPosition() As Point
