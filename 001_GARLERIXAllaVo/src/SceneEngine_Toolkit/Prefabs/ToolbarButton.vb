@@ -182,6 +182,7 @@ Namespace SceneEngine_Toolkit.Prefabs
             GLBitmap.Priorite = 10
             GLBitmap.setPosition(0, 0, 0)
             GLBitmap.Picture = GARLERIX.NetTools.ConvertImage.ConvertToIPictureDisp(Bmap)
+            Bmap.Dispose()
 
             m_Bitmap.Add(GLBitmap)
             GLBitmap.Priorite = 100
@@ -211,6 +212,7 @@ Namespace SceneEngine_Toolkit.Prefabs
             GLBitmap.Priorite = 10
             GLBitmap.setPosition(0, 0, 0)
             GLBitmap.Picture = GARLERIX.NetTools.ConvertImage.ConvertToIPictureDisp(Bmap)
+            Bmap.Dispose()
 
             m_Bitmap.Add(GLBitmap)
             GLBitmap.Priorite = 100
@@ -250,9 +252,11 @@ Namespace SceneEngine_Toolkit.Prefabs
             GLBitmap.Priorite = 10
             GLBitmap.setPosition(0, 0, 0)
             GLBitmap.Picture = GARLERIX.NetTools.ConvertImage.ConvertToIPictureDisp(Bmap)
+            Bmap.Dispose()
 
             m_Bitmap.Add(GLBitmap)
             GLBitmap.Priorite = 100
+            DrawStateBmap.Dispose()
 
         End Sub ' UpdateImage
         ''' <summary>
