@@ -21,10 +21,10 @@ Namespace SceneEngine_Toolkit.Prefabs
         ''' </summary>
         Public Property Material As BaseSpecularMaterial
             Get
-                Return DirectCast(GetComponent(Of Render3D)(0).BaseMaterial, BaseSpecularMaterial)
+                Return DirectCast(GetComponent(Of Render3D)(0)?.BaseMaterial, BaseSpecularMaterial)
             End Get
             Set(value As BaseSpecularMaterial)
-                If value IsNot Nothing Then
+                If value IsNot Nothing AndAlso GetComponent(Of Render3D)(0) IsNot Nothing Then
                     GetComponent(Of Render3D)(0).BaseMaterial = value
                 End If
             End Set

@@ -16,10 +16,10 @@ Namespace SceneEngine_Toolkit.Prefabs
         ''' </summary>
         Public Property Material As SceneEngine.BaseSpecularMaterial
             Get
-                Return Me.GetComponent(Of SceneEngine.Render3D).BaseMaterial
+                Return Me.GetComponent(Of SceneEngine.Render3D)?.BaseMaterial
             End Get
             Set(value As SceneEngine.BaseSpecularMaterial)
-                If value IsNot Nothing Then
+                If value IsNot Nothing AndAlso Me.GetComponent(Of SceneEngine.Render3D) IsNot Nothing Then
                     Me.GetComponent(Of SceneEngine.Render3D).BaseMaterial = value
                 End If
             End Set
