@@ -72,6 +72,11 @@ Public Class ComponentsTests
         manipulator.SetDragPosition()
         Assert.True(handle.Transform.Position.Distance(New Vect(3, 0, 0)) < 0.000001, handle.Transform.Position.ToString())
         Assert.Equal(handle.Transform.Position, dragged)
+        ' A handler that cancels the movement keeps the handle where it was.
+        AddHandler manipulator.OnDrag, Sub(s, e) e.CancelMovement = True
+        view.Scene.Ray = New Ray With {.origin = New Vect(15, 9, 5), .direction = Down}
+        manipulator.SetDragPosition()
+        Assert.True(handle.Transform.Position.Distance(New Vect(3, 0, 0)) < 0.000001, handle.Transform.Position.ToString())
         manipulator.EndDrag()
         Assert.False(manipulator.InDrag)
     End Sub
@@ -103,6 +108,30 @@ Public Class ComponentsTests
         view.Scene.Ray = New Ray With {.origin = New Vect(-3, 0, 5), .direction = Down}
         manipulator.SetDragPosition()
         Assert.True(parent.Transform.X.Distance(Vect.UnitY) < 0.000001)
+
+        ' About a custom axis, here Z, the cursor a quarter the other way turns the parent back a quarter.
+        manipulator.Constraint = ManipulatorComponent.MovementConstraint_e.Custom_Rotation
+        manipulator.CustomConstraint = Vect.UnitZ
+        view.Scene.Ray = New Ray With {.origin = New Vect(0, -2, 5), .direction = Down}
+        manipulator.SetDragPosition()
+        Assert.True(parent.Transform.X.Distance(New Vect(0, -1, 0)) < 0.000001, parent.Transform.X.ToString())
+    End Sub
+
+    <Fact>
+    Public Sub ManipulatorComponent_TurnsAHandleWithoutParentAboutItsOwnOrigin()
+        Dim view As New SceneView
+        Dim handle As New SceneObject
+        handle.Transform.Position = New Vect(10, 0, 0)
+        view.Scene.Add(handle, False)
+        Dim manipulator = handle.CreateComponent(Of ManipulatorComponent)()
+        manipulator.Constraint = ManipulatorComponent.MovementConstraint_e.Z_Rotation
+
+        ' Grabbed 5 along Y from its origin, then dragged 5 along -X from it: a quarter turn.
+        view.Scene.Ray = New Ray With {.origin = New Vect(10, 5, 5), .direction = Down}
+        manipulator.StartDrag()
+        view.Scene.Ray = New Ray With {.origin = New Vect(5, 0, 5), .direction = Down}
+        manipulator.SetDragPosition()
+        Assert.True(handle.Transform.X.Distance(Vect.UnitY) < 0.000001, handle.Transform.X.ToString())
     End Sub
 
     <Fact>
@@ -129,6 +158,11 @@ Public Class ComponentsTests
         oriented.CreateComponent(Of ViewOrientedComponent)()
         oriented.CreateComponent(Of ViewPositionnedComponent)().InitialPosition = New Vect(2, 3, 0)
         view.Scene.Add(oriented, False)
+        Dim facing As New SceneObject
+        Dim facingY = facing.CreateComponent(Of ViewOrientedComponent)()
+        facingY.FixedAxis = ViewOrientedComponent.AxisOriented_e.Y
+        facingY.OrientedAxis = ViewOrientedComponent.AxisOriented_e.Y
+        view.Scene.Add(facing, False)
 
         ' The view looks along Z with a scale of 4.
         Dim xform As Double() = {1, 0, 0, 0, 1, 0, 0, 0, 1, 0, 0, 0, 4, 0, 0, 0}
@@ -143,6 +177,8 @@ Public Class ComponentsTests
         ' Z turned toward the camera about the fixed X; placed 2 along the view's X and 3 against its Y.
         Assert.True(oriented.Transform.Z.Distance(Down) < 0.000001 AndAlso oriented.Transform.X.Distance(Vect.UnitX) < 0.000001)
         Assert.Equal(New Vect(2, -3, 0), oriented.Transform.Position)
+        ' Y toward the camera, Z along the view's Y.
+        Assert.True(facing.Transform.Y.Distance(Down) < 0.000001 AndAlso facing.Transform.Z.Distance(Vect.UnitY) < 0.000001)
     End Sub
 
     <Fact>
@@ -193,7 +229,11 @@ Public Class ComponentsTests
         view.MouseDown(0, 0, MouseButton_e.LEFT)
         click.Invoke(MouseButton_e.RIGHT)
         click.Invoke(MouseButton_e.MIDDLE)
-        Assert.Equal({"left FRONT", "right "}, calls)
+        ' Untagged, the middle action gets no name.
+        click.MiddleClickAction = Sub(s, tag) calls.Add("middle " & (tag Is Nothing))
+        button.Tag = Nothing
+        click.Invoke(MouseButton_e.MIDDLE)
+        Assert.Equal({"left FRONT", "right ", "middle True"}, calls)
     End Sub
 
     <Fact>

@@ -162,7 +162,7 @@ Namespace SceneEngine_Toolkit.Components
             ' must be set before GetDragTranslation is called below.
             Me.m_startCoordSys = parent.Sys.Copie()
 
-            Dim parentPosition As Vect
+            Dim parentPosition As Vect = Me.m_startCoordSys.Origin
 
             If MoveParent Then
                 ' Init coordinates system to the targeted parent
@@ -229,6 +229,8 @@ Namespace SceneEngine_Toolkit.Components
         ''' </summary>
         Public Sub SetDragTranslation()
             Dim parent As TransformComponent = GetParentTransform()
+            Dim target As TransformComponent = If(MoveParent, parent, SceneObjectRef.Transform)
+            Dim oldPosition As Vect = target.Position
 
             If MoveParent Then
                 ' The target ancestor itself is placed at the constrained point minus the grab
@@ -249,6 +251,12 @@ Namespace SceneEngine_Toolkit.Components
             Dim e As New ManipulatorEventArgs With {.Position = Me.SceneObjectRef.Transform.Position}
 
             RaiseEvent OnDrag(Me, e)
+
+            ' A handler that sets CancelMovement puts the target back where it was.
+            If e.CancelMovement Then
+                target.Position = oldPosition
+                parent.Sys.ResetCache()
+            End If
 
         End Sub
 
@@ -287,10 +295,10 @@ Namespace SceneEngine_Toolkit.Components
                 Case MovementConstraint_e.XY_Translation, MovementConstraint_e.Z_Rotation, MovementConstraint_e.Z_RotationAndTranslation
                     newPosition = Me.GetDragPositionOnPlane(Me.m_startCoordSys.Z)
 
-                Case MovementConstraint_e.CustomPlane
+                Case MovementConstraint_e.CustomPlane, MovementConstraint_e.Custom_Rotation
                     newPosition = Me.GetDragPositionOnPlane(Me.CustomConstraint)
                 Case Else
-                    ' Cases not listed (None, Custom_Rotation) give the origin (0,0,0).
+                    ' Cases not listed (None) give the origin (0,0,0).
                     newPosition = New Vect(0.0, 0.0, 0.0)
 
             End Select
