@@ -77,6 +77,13 @@ Public Class SceneViewTests
     End Sub
 
     <Fact>
+    Public Sub OrientAndZoomToFit_WithNoViewLinked_DoNothing()
+        Dim view As New SceneView()
+        view.OrientActiveView("TOP")
+        view.ZoomToFit()
+    End Sub
+
+    <Fact>
     Public Sub GetRayFromScreenCoordinates_LooksAlongTheViewThroughThePixel()
         Dim view As New SceneView()
         view.Scene.Add(New Box(4, 4, 4, True), True)

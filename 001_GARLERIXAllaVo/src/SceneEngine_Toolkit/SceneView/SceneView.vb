@@ -71,24 +71,23 @@ Namespace SceneEngine_Toolkit.SceneView
         End Sub
 
         ''' <summary>
-        ''' With no active view the key goes to every linked view; this path needs LinkSceneToView
-        ''' to have run.
+        ''' With no active view the key goes to every linked view; with none linked it does nothing.
         ''' </summary>
         Public Sub OrientActiveView(key As String)
-            If ActiveView Is Nothing Then
+            If ActiveView Is Nothing AndAlso m_Views IsNot Nothing Then
                 For Each View In m_Views.Values
                     View.Orient(key)
                 Next
-            Else
+            ElseIf ActiveView IsNot Nothing Then
                 ActiveView.Orient(key)
             End If
         End Sub
         Public Sub ZoomToFit()
-            If ActiveView Is Nothing Then
+            If ActiveView Is Nothing AndAlso m_Views IsNot Nothing Then
                 For Each View In m_Views.Values
                     View.ZoomToFit()
                 Next
-            Else
+            ElseIf ActiveView IsNot Nothing Then
                 ActiveView.ZoomToFit()
             End If
         End Sub
