@@ -91,4 +91,31 @@ Public Class DataModelTests
         Assert.Null(picked(12, 5))
     End Sub
 
+    <Fact>
+    Public Sub BodyDataModel_BVHObject_BoxesHoldTheirEdges()
+        ' Facets at x 0-4, 30-34 and 36-40 are split at x 20. The edge at y 2 from x 0 to 39 (centre 19.5)
+        ' goes left; the edge from x 20 to 21, built first, goes right.
+        Dim tess As New TessellationDataModel
+        Dim points = {0, 0, 4, 0, 0, 4, 36, 0, 40, 0, 40, 4, 30, 0, 34, 0, 34, 4, 20, 0, 21, 0, 0, 2, 39, 2}
+        For i = 0 To points.Length \ 2 - 1
+            tess.Vertices.Add(i, New Vect(points(2 * i), points(2 * i + 1), 0))
+        Next
+        Dim body As New BodyDataModel With {.Tessellation = tess}
+        For f = 0 To 2
+            tess.Facets.Add(f, New FacetDataModel With {.VerticesIDs = New List(Of Integer) From {3 * f, 3 * f + 1, 3 * f + 2}})
+        Next
+        For e = 0 To 1
+            tess.Fins.Add(e, New FinDataModel With {.EntityID = e, .VerticesIDs = New List(Of Integer) From {9 + 2 * e, 10 + 2 * e}})
+            body.Edges.Add(New EdgeDataModel With {.ID = e, .FinsIDs = New List(Of Integer) From {e}})
+        Next
+        Dim bvh As New BodyDataModel_BVHObject
+        bvh.AddBDM(body)
+        bvh.BuildBVH()
+        Dim view As New SceneView
+        view.Scene.Add(bvh, True)
+
+        view.MouseMove(30, 2, {1, 0, 0, 0, 1, 0, 0, 0, 1, 0, 0, 0, 1, 0, 0, 0})
+        Assert.Equal(1, Assert.IsType(Of BodyDataModel_BVHObject.FinCollider)(view.Scene.Hover.HoveredObject?.GetCollider()).EdgeID)
+    End Sub
+
 End Class

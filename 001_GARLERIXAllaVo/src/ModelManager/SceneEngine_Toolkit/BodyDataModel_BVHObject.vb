@@ -149,7 +149,7 @@ Namespace ModelManager.SceneEngine_Toolkit
                 End With
             Next
             For I As Integer = 0 To FinCount - 1
-                Dim FinID As UInt32 = m_FinIdx(FirstFinIdx + I)
+                Dim FinID As UInt32 = m_FinIdx(m_FinInter(FirstFinIdx + I))
                 Dim Fin As FinDataModel = m_BDM.Tessellation.Fins(FinID)
 
                 With m_BDM.Tessellation
