@@ -89,6 +89,13 @@ Public Class DataModelTests
         Dim corner = body.Vertices(0).Position
         Assert.IsType(Of SphereCollider)(picked(corner.x, corner.y))
         Assert.Null(picked(12, 5))
+
+        ' Over the first facet and its diagonal, a ray pointing away or running parallel to the plane misses.
+        Dim t As Double
+        For Each collider In bvh.Children.Select(Function(c) c.GetCollider()).Where(Function(c) TypeOf c IsNot SphereCollider)
+            Assert.False(collider.IsColliding(New Ray With {.origin = New Vect(5, 4.9995, 5), .direction = New Vect(0, 0, 1)}, t))
+            Assert.False(collider.IsColliding(New Ray With {.origin = New Vect(7, 3, 1), .direction = New Vect(-1, 0, 0)}, t))
+        Next
     End Sub
 
     <Fact>

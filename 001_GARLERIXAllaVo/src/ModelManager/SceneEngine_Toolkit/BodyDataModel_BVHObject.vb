@@ -372,10 +372,11 @@ Namespace ModelManager.SceneEngine_Toolkit
                 ' Calculate travel DISTANCE
                 Dim t As Single = -TempIV * (C.DotProduct(P))
 
-                ' A hit must fall inside the triangle: u = 0.2, v = 0.3 passes, while u = 0.7, v =
-                ' 0.4 sums to 1.1 and misses.
-                If (u < 0.0F) OrElse (v < 0.0F) OrElse
-                   ((u + v) > 1.0F) Then
+                ' A hit must fall inside the triangle and ahead of the origin: u = 0.2, v = 0.3
+                ' passes, while u = 0.7, v = 0.4 sums to 1.1 and misses. A ray parallel to the plane
+                ' gives NaN or infinite values, which fail these tests.
+                If Not ((u >= 0.0F) AndAlso (v >= 0.0F) AndAlso
+                   ((u + v) <= 1.0F) AndAlso (t >= 0.0F)) Then
                     t = -1.0F
                     Return False
                 End If
@@ -446,7 +447,7 @@ Namespace ModelManager.SceneEngine_Toolkit
                     ' For an edge of length 2, ndotn is 4 and a midpoint hit gives l = 2.
                     If (l > 0.0) AndAlso (l < ndotn) Then
                         out_travel = travel
-                        Return True
+                        Return travel >= 0.0
                     Else
                         ' first end point not an intersection
                         ' pick closest end and intersect
@@ -460,7 +461,7 @@ Namespace ModelManager.SceneEngine_Toolkit
 
                         If (disc > 0.0) Then
                             out_travel = -b - System.Math.Sqrt(disc)
-                            Return True
+                            Return out_travel >= 0.0
                         End If
                     End If
                 End If
