@@ -46,6 +46,16 @@ Public Class ComponentsTests
         mesh.Init()
         Assert.True(mesh.IsColliding(New Ray With {.origin = New Vect(3, 7, 5), .direction = Down}, travel))
         Assert.Equal(5, travel, 2)
+        ' A ray coming down from z 5 travels 5 to each flat shape at z 0.
+        Dim annulus = so.CreateCollider(Of Annulus2DCollider)()
+        annulus.Init(1, 2)
+        Dim quadrant = so.CreateCollider(Of Quadrant2DCollider)()
+        quadrant.Init(2)
+        For Each flat In New Collider() {disc, ring, rect, triangle, annulus, quadrant}
+            travel = 0
+            Assert.True(flat.IsColliding(New Ray With {.origin = New Vect(1, 1, 5), .direction = Down}, travel))
+            Assert.Equal(5, travel, 6)
+        Next
     End Sub
 
     <Fact>

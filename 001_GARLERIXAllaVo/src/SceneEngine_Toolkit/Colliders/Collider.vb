@@ -30,7 +30,7 @@ Public Class Annulus2DCollider
         If x > m_outerRadius Then Return False
         ' When direction.z = 0 the ray is parallel to the plane, and this Double division gives
         ' Infinity or NaN instead of throwing.
-        out_travel = ray.origin.z / ray.direction.z
+        out_travel = -ray.origin.z / ray.direction.z
         Return True
     End Function
     Protected Overrides Function _isHovering(x As Double, y As Double) As Boolean
@@ -87,6 +87,7 @@ Public Class AxisAlignRectangle2DCollider
         ' The edges count as inside.
         If pt_loc.x < m_xmin OrElse pt_loc.x > m_xmax Then Return False
         If pt_loc.y < m_ymin OrElse pt_loc.y > m_ymax Then Return False
+        out_travel = -ray.origin.z / ray.direction.z
         Return True
     End Function
 
@@ -121,7 +122,7 @@ Public Class Circle2DCollider
         Intersection.IntersectionLinePlane(ray.direction, ray.origin, Eagle.Vect.UnitZ, New Eagle.Vect(0.0), pt_loc)
         Dim x As Double = pt_loc.Norm
         If x > m_radius Then Return False
-        out_travel = ray.origin.z / ray.direction.z
+        out_travel = -ray.origin.z / ray.direction.z
         Return True
     End Function
     Protected Overrides Function _isHovering(x As Double, y As Double) As Boolean
@@ -243,7 +244,7 @@ Public Class Quadrant2DCollider
         If x < 0 Then Return False
         If y < 0 Then Return False
         If pt_loc.Norm > m_radius Then Return False
-        out_travel = ray.origin.z / ray.direction.z
+        out_travel = -ray.origin.z / ray.direction.z
         Return True
     End Function
 
@@ -283,7 +284,7 @@ Public Class QuadrantAnnulus2DCollider
         ' Both radius bounds are inclusive, so points on either arc count as hits.
         If r < m_innerRadius Then Return False
         If r > m_outerRadius Then Return False
-        out_travel = ray.origin.z / ray.direction.z
+        out_travel = -ray.origin.z / ray.direction.z
         Return True
     End Function
     Protected Overrides Function _isHovering(x As Double, y As Double) As Boolean

@@ -55,6 +55,7 @@ Namespace SceneEngine_Toolkit.Colliders
             hasNegative = d1 < 0.0 OrElse d2 < 0.0 OrElse d3 < 0.0
             hasPositive = d1 > 0.0 OrElse d2 > 0.0 OrElse d3 > 0.0
 
+            out_travel = -ray.origin.z / ray.direction.z
             Return Not hasNegative OrElse Not hasPositive
         End Function
 
