@@ -247,7 +247,9 @@ Namespace ModelManager.Converter.ELVENOMesh
                         values(index) = -1
                         index += 1
                     Else
-                        values(index) = counterFin
+                        ' The neighbour: the face's other facet holding both ends of the fin, by output position.
+                        Dim finVertices = FaceDM.Body.Tessellation.Fins.Item(Facet.FinsIDs.Item(counterVertices)).VerticesIDs
+                        values(index) = FaceDM.FacetsIDs.FindIndex(Function(f) f <> IdFacet AndAlso finVertices.All(Function(v) FaceDM.Body.Tessellation.Facets.Item(f).VerticesIDs.Contains(v)))
                         index += 1
                     End If
                     counterVertices += 1
