@@ -59,9 +59,12 @@ Public Class SceneViewTests
     <Fact>
     Public Sub MouseMove_PicksThroughAGroupsBox()
         Dim view As New SceneView()
-        ' A group's box is entered before its children and before what lies behind it.
+        ' A group's box is entered before its children and before what lies behind it; its farther child comes first.
         Dim group As New SceneEngine.SceneObject()
         group.CreateCollider(Of SceneEngine.BoxCollider)().AABB = New AxisAlignBox(-20, -5, -5, 20, 5, 5)
+        Dim back As New Box(2, 2, 2, True)
+        back.Transform.Position = New Vect(0, 0, -4)
+        group.AddChild(back)
         Dim child As New Box(4, 4, 4, True)
         group.AddChild(child)
         Dim behind As New Box(10, 10, 10, True)
