@@ -64,6 +64,11 @@ Public Class TransformHelpTests
         Dim other As New SceneObject
         other.Transform.Position = New Vect(0, 0, 3)
         Near(New Vect(-1, 8, 3), TransformHelp.TransformPointFromSceneObjectToSceneObject(New Vect(), other, Grandchild))
+        ' A child of the root turned a quarter about Z: its X axis is the root's Y.
+        Dim turned As New SceneObject
+        turned.Transform.Rotate(Quaternion.RotationBetween(Vect.UnitX, Vect.UnitY))
+        Root.AddChild(turned)
+        Near(Vect.UnitY, TransformHelp.TransformVectFromSceneObjectToSceneObject(Vect.UnitX, turned, Root))
     End Sub
 
 End Class
