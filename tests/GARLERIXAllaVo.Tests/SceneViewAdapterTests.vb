@@ -112,6 +112,9 @@ Public Class SceneViewAdapterTests
             view.Play("move", MouseButtons.None, 50, 50)
             Assert.Equal(draws, scene.Draws)
             Assert.Equal(4, scene.Noted.Count)
+            ' With every view unlinked, the key commands have no view to act on.
+            scene.ZoomToFit()
+            scene.OrientActiveView("TOP")
         End Using
     End Sub
 

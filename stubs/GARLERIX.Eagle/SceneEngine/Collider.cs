@@ -32,8 +32,8 @@ namespace GARLERIX.Eagle.SceneEngine
     }
 
     /// <summary>A box collider of the program's overlays: a ray that hits its box reports the travel
-    /// double.NegativeInfinity, nearer than any collider without priority reports (the flat ones report
-    /// negative travels too), so the overlay takes the pick from whatever lies in front of it.</summary>
+    /// double.NegativeInfinity, nearer than any collider without priority reports, so the overlay takes
+    /// the pick from whatever lies in front of it.</summary>
     public class PriorityBoxCollider : BoxCollider
     {
         protected override bool _isColliding(Ray ray, [Optional, DefaultParameterValue(0.0)] ref double out_travel)

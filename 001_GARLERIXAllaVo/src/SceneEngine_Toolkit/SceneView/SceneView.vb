@@ -39,12 +39,14 @@ Namespace SceneEngine_Toolkit.SceneView
                     View.Unlink()
                 Next
                 m_Views = Nothing
+                ActiveView = Nothing
             End If
         End Sub
         Public Sub UnlinkToView(view As Object)
             If view IsNot Nothing Then
                 If m_Views IsNot Nothing Then
                     If m_Views.ContainsKey(view) Then
+                        If ActiveView Is m_Views(view) Then ActiveView = Nothing
                         m_Views(view).Unlink()
                         m_Views.Remove(view)
                     End If
