@@ -217,7 +217,6 @@ Namespace ModelManager.Converter.ELVENOMesh
             ' vertex and 11 per facet; 4 vertices and 2 facets give 39 values.
             Dim values(5 + 3 * VertexIds.Count + 11 * FaceDM.FacetsIDs.Count - 1) As Object
             Dim index As Integer = 0
-            Dim counterFin As Integer = 0
             ' Stride 1 means no vertex flags, so each vertex is three coordinates.
             values(index) = 1 'stride
             index += 1
@@ -259,7 +258,6 @@ Namespace ModelManager.Converter.ELVENOMesh
                 index += 1
                 values(index) = FaceDM.ID
                 index += 1
-                counterFin += 1
             Next
             values(index) = 0
             index += 1
