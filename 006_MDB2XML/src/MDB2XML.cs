@@ -17,17 +17,17 @@ namespace MDB2XML
 		{
 			try
 			{
-				string text = null;
+				string connectionString = null;
 				DataSet dataSet = null;
 				if (pProvider == Provider_Type.Microsoft_Jet_OLEDB_4)
 				{
-					text = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + MDBSource + ";Persist Security Info=False";
+					connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + MDBSource + ";Persist Security Info=False";
 				}
 				else
 				{
-					text = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + MDBSource + ";Persist Security Info=False";
+					connectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + MDBSource + ";Persist Security Info=False";
 				}
-				dataSet = OLEDBQueryDataSet(text, QueryString);
+				dataSet = OLEDBQueryDataSet(connectionString, QueryString);
 				if (dataSet == null)
 				{
 					return false;

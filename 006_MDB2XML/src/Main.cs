@@ -15,50 +15,43 @@ namespace MDB2XML
 				if (cmdArgs.Length > 0)
 				{
 					TextReader textReader = null;
-					string item = null;
-					int num = 1;
-					string text = "";
-					string text2 = "";
+					string key = null;
+					int position = 1;
+					string queryString = "";
+					string mdbSource = "";
 					string destination = "";
-					string[] array2 = cmdArgs;
-					for (int num5 = 0; num5 < array2.Length; num5++)
+					foreach (string argument in cmdArgs)
 					{
-						string text3 = array2[num5];
 						// Arguments come in pairs: odd positions (counting from 1) are keys with
 						// leading and trailing dashes trimmed, even positions are values. A
 						// trailing key with no value is ignored.
-						if (num % 2 == 1)
+						if (position % 2 == 1)
 						{
-							item = text3.Trim(new char[1]
-							{
-								'-'
-							});
+							key = argument.Trim('-');
 						}
 						else
 						{
-							string expression = text3;
-							string text4 = item;
 							// Binary comparison, so keys are case-sensitive, and unknown keys are
 							// skipped.
-							if (Operators.CompareString(text4, "fquery", false) == 0)
+							if (Operators.CompareString(key, "fquery", false) == 0)
 							{
-								textReader = File.OpenText(expression);
-								text = textReader.ReadToEnd();
+								textReader = File.OpenText(argument);
+								queryString = textReader.ReadToEnd();
 								textReader.Close();
 							}
-							else if (Operators.CompareString(text4, "mdb", false) == 0)
+							else if (Operators.CompareString(key, "mdb", false) == 0)
 							{
-								text2 = expression;
+								mdbSource = argument;
 							}
-							else if (Operators.CompareString(text4, "xml", false) == 0)
+							else if (Operators.CompareString(key, "xml", false) == 0)
 							{
-								destination = expression;
+								destination = argument;
 							}
 						}
-						num++;
+						position++;
 					}
 					// A false result or any exception, such as a missing query file, ends the run with exit code 1.
-					if (!MDB2XML.Generate(text, text2, destination, MDB2XML.Provider_Type.Microsoft_ACE_OLEDB_12))
+					if (!MDB2XML.Generate(queryString, mdbSource, destination, MDB2XML.Provider_Type.Microsoft_ACE_OLEDB_12))
 					{
 						Environment.ExitCode = 1;
 					}
