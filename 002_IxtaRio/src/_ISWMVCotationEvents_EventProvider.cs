@@ -25,7 +25,7 @@ namespace IxtaRio
 				0x4c, 0x86, 0xb4, 0x8b, 0x53, 0xa5, 0x9b, 0xce, 0x9c } );
 
 			((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(ref g, out pCP);
-			m_ConnectionPoint = (IConnectionPoint)pCP;
+			m_ConnectionPoint = pCP;
 			m_aEventSinkHelpers = new ArrayList();
 		}
 

@@ -20,7 +20,7 @@ namespace IxtaRio
 				0x40, 0xa9, 0x1e, 0x5f, 0x9, 0xa, 0x68, 0x97, 0x47 } );
 
 			((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(ref g, out pCP);
-			m_ConnectionPoint = (IConnectionPoint)pCP;
+			m_ConnectionPoint = pCP;
 			// Each Init call starts a new, empty list of sink helpers.
 			m_aEventSinkHelpers = new ArrayList();
 		}
