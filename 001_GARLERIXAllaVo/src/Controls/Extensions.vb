@@ -12,7 +12,7 @@ Public Module Extensions
   Public Sub ResumeDrawing(ByVal Target As Control, ByVal Redraw As Boolean)
     ' Painting is allowed again, but changes made while suspended stay unpainted until the Refresh
     ' below.
-    SendMessage(Target.Handle, 11, True, IntPtr.Zero)
+    SendMessage(Target.Handle, WM_SETREDRAW, True, IntPtr.Zero)
 
     If Not Redraw Then Return
     Target.Refresh()
@@ -21,7 +21,7 @@ Public Module Extensions
   <Extension()>
   Public Sub SuspendDrawing(ByVal Target As Control)
     ' Every call needs a later ResumeDrawing, or the control keeps showing stale pixels.
-    SendMessage(Target.Handle, 11, False, IntPtr.Zero)
+    SendMessage(Target.Handle, WM_SETREDRAW, False, IntPtr.Zero)
   End Sub
 
   <Extension()>
