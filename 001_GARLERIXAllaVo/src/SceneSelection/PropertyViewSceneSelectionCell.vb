@@ -33,7 +33,7 @@ Namespace SceneSelection
       m_EditingControl = CType(DataGridView.EditingControl, PropertyViewSCeneSelectionEditingControl)
 
       Dim V = CType(Me.Value, PropertyViewVariable_SceneSelection)
-      m_EditingControl.PropertyViewVariable_SceneSelection = CType(V, PropertyViewVariable_SceneSelection)
+      m_EditingControl.PropertyViewVariable_SceneSelection = V
       Return
     End Sub
 
@@ -55,21 +55,18 @@ Namespace SceneSelection
     Public Overrides Function ParseFormattedValue(ByVal formattedValue As Object, ByVal cellStyle As System.Windows.Forms.DataGridViewCellStyle, ByVal formattedValueTypeConverter As System.ComponentModel.TypeConverter, ByVal valueTypeConverter As System.ComponentModel.TypeConverter) As Object
       ' The formatted text is ignored. The committed value is always the same variable object, and
       ' its Item has already been set by the selection events.
-      Dim retobj = CType(Me.Value, PropertyViewVariable_SceneSelection)
-      Return retobj
+      Return CType(Me.Value, PropertyViewVariable_SceneSelection)
     End Function
 
     Protected Overrides Sub OnMouseMove(ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
       Try
         If (Not m_ActionRects Is Nothing) Then
-          Dim lKvp As New KeyValuePair(Of String, Rectangle)
           For Each Kvp As KeyValuePair(Of String, Rectangle) In m_ActionRects
-            lKvp = Kvp
             ' The first rectangle that contains the point wins. A repaint happens only when the
             ' hovered key changes, and Update forces it at once.
-            If (lKvp.Value.Contains(e.X, e.Y) = True) Then
-              If (m_MouseOnActionsRects <> lKvp.Key) Then
-                m_MouseOnActionsRects = lKvp.Key
+            If (Kvp.Value.Contains(e.X, e.Y) = True) Then
+              If (m_MouseOnActionsRects <> Kvp.Key) Then
+                m_MouseOnActionsRects = Kvp.Key
                 DataGridView.InvalidateCell(Me)
                 DataGridView.Update()
               End If
@@ -145,9 +142,9 @@ Namespace SceneSelection
 
           Dim SWLVV As PropertyViewVariable_SceneSelection = CType(value, PropertyViewVariable_SceneSelection)
           If ((Not SWLVV Is Nothing) AndAlso (Not SWLVV.Item Is Nothing)) Then
-            ' Any non-zero status turns the text red. A status of zero, or no item, keeps the
-            ' style colour.
-            If (CInt(SWLVV.Item.Status) <> 0) Then
+            ' Any status other than Ok turns the text red. Ok, or no item, keeps the style
+            ' colour.
+            If (SWLVV.Item.Status <> ItemStatus_e.Ok) Then
               cellStyle.ForeColor = Color.Red
             End If
           End If
