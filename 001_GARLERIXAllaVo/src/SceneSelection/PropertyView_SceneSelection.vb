@@ -121,11 +121,7 @@ Namespace SceneSelection
     End Property
 
     Public Overrides Function GetImage(UIIS As NetToolsMgr.UIImageSizeToUse_e, CheckDefault As Boolean) As Image
-      Dim RetImg As Image
-
-      RetImg = MyBase.GetImage(UIIS, CheckDefault)
-
-      Return RetImg
+      Return MyBase.GetImage(UIIS, CheckDefault)
     End Function
 
     Public Overrides Function TrySetValue(ByVal valobj As Object) As Boolean
