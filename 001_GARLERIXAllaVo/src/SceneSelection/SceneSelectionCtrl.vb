@@ -203,7 +203,7 @@ Public Class SceneSelectionCtrl
     ''' A left press while not taking picks starts taking picks. While taking picks, only a press
     ''' outside any item stops it.
     ''' </summary>
-    Private Sub lbSelection_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lbSelection.MouseDown
+    Private Sub lbSelection_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lbSelection.MouseDown
         Try
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 If OnSelection Then
@@ -274,7 +274,7 @@ Public Class SceneSelectionCtrl
 
     Private Sub pColor_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles pColor.Paint
         Dim g As System.Drawing.Graphics = e.Graphics
-        Using borderPen As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(180, Byte), Integer), CType(CType(180, Byte), Integer), CType(CType(180, Byte), Integer)), 1)
+        Using borderPen As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.FromArgb(255, 180, 180, 180), 1)
             ' Only the top and left edges are drawn, which joins the strip to the list border.
             g.DrawLine(borderPen, 0, 0, pColor.Width, 0)
             g.DrawLine(borderPen, 0, 0, 0, pColor.Height)
