@@ -382,7 +382,7 @@ Namespace Controls
 
             Public Property Dock() As System.Windows.Forms.DockStyle
                 Get
-                    Return CType(control.Dock, System.Windows.Forms.DockStyle)
+                    Return control.Dock
                 End Get
                 Set(value As System.Windows.Forms.DockStyle)
                     ' Routed through SetValue rather than assigning the control directly, so the
