@@ -56,9 +56,7 @@ Public Class ViewCtrl(Of TViewModel As {ViewModel, New})
     Protected Sub ViewModel_Validated(sender As Object, e As EventArgs)
         ' Every attached control loses its error first, so a field that has become valid no longer
         ' shows an icon.
-        Dim q = Me.ViewModel.AttachedControls.ToList
-
-        q.ForEach(Sub(c) m_errorProvider.SetError(c.Value, ""))
+        Me.ViewModel.AttachedControls.ToList.ForEach(Sub(c) m_errorProvider.SetError(c.Value, ""))
 
         ' Error is empty exactly when Messages has no entries, so nothing is set in that case.
         If Not String.IsNullOrEmpty(Me.ViewModel.Error) Then
