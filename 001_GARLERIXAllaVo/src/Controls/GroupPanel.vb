@@ -551,8 +551,6 @@ Public Class GroupPanel : Inherits Panel
         Dim TextHeight = e.Graphics.MeasureString(Me.Text, m_TitleFont).Height
         Dim HorzBorderPadding As Integer = 8
         Dim VertBorderPadding As Integer = 2
-        VertBorderPadding = 2
-        HorzBorderPadding = 8
         If Not Image Is Nothing Then
             HorzBorderPadding = Math.Max(Image.Width + 2, 18)
         End If
