@@ -123,29 +123,28 @@ Namespace ModelManager.SceneEngine_Toolkit
                                    ByVal FirstFinIdx As UInt32, ByVal FinCount As UInt32,
                                    ByVal FirstVertIdx As UInt32, ByVal VertCount As UInt32)
 
-            ' Up* collect the minimum and Lo* the maximum. They start at the extreme doubles so
-            ' the first item sets them. With no items the box stays inverted, with lower above
-            ' upper.
-            Dim UpX As Double = Double.MaxValue
-            Dim UpY As Double = Double.MaxValue
-            Dim UpZ As Double = Double.MaxValue
+            ' Min* and Max* start at the extreme doubles so the first item sets them. With no
+            ' items the box stays inverted, with lower above upper.
+            Dim MinX As Double = Double.MaxValue
+            Dim MinY As Double = Double.MaxValue
+            Dim MinZ As Double = Double.MaxValue
 
-            Dim LoX As Double = Double.MinValue
-            Dim LoY As Double = Double.MinValue
-            Dim LoZ As Double = Double.MinValue
+            Dim MaxX As Double = Double.MinValue
+            Dim MaxY As Double = Double.MinValue
+            Dim MaxZ As Double = Double.MinValue
 
             For I As Integer = 0 To TriCount - 1
                 Dim TriID As UInt32 = m_TriIdx(FirstTriIdx + I)
                 Dim Facet As FacetDataModel = m_BDM.Tessellation.Facets(TriID)
 
                 With m_BDM.Tessellation
-                    UpX = Eagle.Math.Min(UpX, .Vertices(Facet.VerticesIDs(0)).x, .Vertices(Facet.VerticesIDs(1)).x, .Vertices(Facet.VerticesIDs(2)).x)
-                    UpY = Eagle.Math.Min(UpY, .Vertices(Facet.VerticesIDs(0)).y, .Vertices(Facet.VerticesIDs(1)).y, .Vertices(Facet.VerticesIDs(2)).y)
-                    UpZ = Eagle.Math.Min(UpZ, .Vertices(Facet.VerticesIDs(0)).z, .Vertices(Facet.VerticesIDs(1)).z, .Vertices(Facet.VerticesIDs(2)).z)
+                    MinX = Eagle.Math.Min(MinX, .Vertices(Facet.VerticesIDs(0)).x, .Vertices(Facet.VerticesIDs(1)).x, .Vertices(Facet.VerticesIDs(2)).x)
+                    MinY = Eagle.Math.Min(MinY, .Vertices(Facet.VerticesIDs(0)).y, .Vertices(Facet.VerticesIDs(1)).y, .Vertices(Facet.VerticesIDs(2)).y)
+                    MinZ = Eagle.Math.Min(MinZ, .Vertices(Facet.VerticesIDs(0)).z, .Vertices(Facet.VerticesIDs(1)).z, .Vertices(Facet.VerticesIDs(2)).z)
 
-                    LoX = Eagle.Math.Max(LoX, .Vertices(Facet.VerticesIDs(0)).x, .Vertices(Facet.VerticesIDs(1)).x, .Vertices(Facet.VerticesIDs(2)).x)
-                    LoY = Eagle.Math.Max(LoY, .Vertices(Facet.VerticesIDs(0)).y, .Vertices(Facet.VerticesIDs(1)).y, .Vertices(Facet.VerticesIDs(2)).y)
-                    LoZ = Eagle.Math.Max(LoZ, .Vertices(Facet.VerticesIDs(0)).z, .Vertices(Facet.VerticesIDs(1)).z, .Vertices(Facet.VerticesIDs(2)).z)
+                    MaxX = Eagle.Math.Max(MaxX, .Vertices(Facet.VerticesIDs(0)).x, .Vertices(Facet.VerticesIDs(1)).x, .Vertices(Facet.VerticesIDs(2)).x)
+                    MaxY = Eagle.Math.Max(MaxY, .Vertices(Facet.VerticesIDs(0)).y, .Vertices(Facet.VerticesIDs(1)).y, .Vertices(Facet.VerticesIDs(2)).y)
+                    MaxZ = Eagle.Math.Max(MaxZ, .Vertices(Facet.VerticesIDs(0)).z, .Vertices(Facet.VerticesIDs(1)).z, .Vertices(Facet.VerticesIDs(2)).z)
                 End With
             Next
             For I As Integer = 0 To FinCount - 1
@@ -153,13 +152,13 @@ Namespace ModelManager.SceneEngine_Toolkit
                 Dim Fin As FinDataModel = m_BDM.Tessellation.Fins(FinID)
 
                 With m_BDM.Tessellation
-                    UpX = Eagle.Math.Min(UpX, .Vertices(Fin.VerticesIDs(0)).x, .Vertices(Fin.VerticesIDs(1)).x)
-                    UpY = Eagle.Math.Min(UpY, .Vertices(Fin.VerticesIDs(0)).y, .Vertices(Fin.VerticesIDs(1)).y)
-                    UpZ = Eagle.Math.Min(UpZ, .Vertices(Fin.VerticesIDs(0)).z, .Vertices(Fin.VerticesIDs(1)).z)
+                    MinX = Eagle.Math.Min(MinX, .Vertices(Fin.VerticesIDs(0)).x, .Vertices(Fin.VerticesIDs(1)).x)
+                    MinY = Eagle.Math.Min(MinY, .Vertices(Fin.VerticesIDs(0)).y, .Vertices(Fin.VerticesIDs(1)).y)
+                    MinZ = Eagle.Math.Min(MinZ, .Vertices(Fin.VerticesIDs(0)).z, .Vertices(Fin.VerticesIDs(1)).z)
 
-                    LoX = Eagle.Math.Max(LoX, .Vertices(Fin.VerticesIDs(0)).x, .Vertices(Fin.VerticesIDs(1)).x)
-                    LoY = Eagle.Math.Max(LoY, .Vertices(Fin.VerticesIDs(0)).y, .Vertices(Fin.VerticesIDs(1)).y)
-                    LoZ = Eagle.Math.Max(LoZ, .Vertices(Fin.VerticesIDs(0)).z, .Vertices(Fin.VerticesIDs(1)).z)
+                    MaxX = Eagle.Math.Max(MaxX, .Vertices(Fin.VerticesIDs(0)).x, .Vertices(Fin.VerticesIDs(1)).x)
+                    MaxY = Eagle.Math.Max(MaxY, .Vertices(Fin.VerticesIDs(0)).y, .Vertices(Fin.VerticesIDs(1)).y)
+                    MaxZ = Eagle.Math.Max(MaxZ, .Vertices(Fin.VerticesIDs(0)).z, .Vertices(Fin.VerticesIDs(1)).z)
                 End With
             Next
             For I As Integer = 0 To VertCount - 1
@@ -167,18 +166,18 @@ Namespace ModelManager.SceneEngine_Toolkit
                 Dim Vertex As Vect = m_VertPosition(VertID)
 
                 With m_BDM.Tessellation
-                    UpX = Eagle.Math.Min(UpX, Vertex.x, Vertex.x)
-                    UpY = Eagle.Math.Min(UpY, Vertex.y, Vertex.y)
-                    UpZ = Eagle.Math.Min(UpZ, Vertex.z, Vertex.z)
+                    MinX = Eagle.Math.Min(MinX, Vertex.x, Vertex.x)
+                    MinY = Eagle.Math.Min(MinY, Vertex.y, Vertex.y)
+                    MinZ = Eagle.Math.Min(MinZ, Vertex.z, Vertex.z)
 
-                    LoX = Eagle.Math.Max(LoX, Vertex.x, Vertex.x)
-                    LoY = Eagle.Math.Max(LoY, Vertex.y, Vertex.y)
-                    LoZ = Eagle.Math.Max(LoZ, Vertex.z, Vertex.z)
+                    MaxX = Eagle.Math.Max(MaxX, Vertex.x, Vertex.x)
+                    MaxY = Eagle.Math.Max(MaxY, Vertex.y, Vertex.y)
+                    MaxZ = Eagle.Math.Max(MaxZ, Vertex.z, Vertex.z)
                 End With
             Next
 
             Dim Col As BoxCollider = so.CreateCollider(Of BoxCollider)
-            Col.AABB = New AxisAlignBox(UpX, UpY, UpZ, LoX, LoY, LoZ)
+            Col.AABB = New AxisAlignBox(MinX, MinY, MinZ, MaxX, MaxY, MaxZ)
         End Sub
 
         Private Sub Subdivide(ByRef so As SceneObject,
