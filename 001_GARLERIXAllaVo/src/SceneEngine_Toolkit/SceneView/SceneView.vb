@@ -138,12 +138,12 @@ Namespace SceneEngine_Toolkit.SceneView
             ' While something is selected and hovered, moves drive the manipulator and hover is
             ' not updated; the first move starts the drag.
             If hovered IsNot Nothing AndAlso Scene.Selection.HasSelected Then
-                Dim CylindricalTransformer As ManipulatorComponent = Nothing
-                If hovered.TryGetComponent(CylindricalTransformer) Then
-                    If CylindricalTransformer.InDrag Then
-                        CylindricalTransformer.SetDragPosition()
+                Dim manipulator As ManipulatorComponent = Nothing
+                If hovered.TryGetComponent(manipulator) Then
+                    If manipulator.InDrag Then
+                        manipulator.SetDragPosition()
                     Else
-                        CylindricalTransformer.StartDrag(True)
+                        manipulator.StartDrag(True)
                     End If
                 End If
             Else
