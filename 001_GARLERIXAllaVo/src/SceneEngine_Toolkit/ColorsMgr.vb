@@ -138,7 +138,7 @@ Public Module ColorsMgr
     'Mesh Face Colors
     Private _MeshFaceDefault As Object = New BaseSpecularMaterial() With {.Albedo = Eagle.Color.RGB.FromArgb(1.0 * 200 / 255),
                                                                 .Ambient = 0.5,
-                                                                .DepthTest = 0,
+                                                                .DepthTest = DepthTestMode.Unspecified,
                                                                 .Diffuse = 0.5,
                                                                 .Emission = 0,
                                                                 .Opacity = 1,
@@ -170,7 +170,7 @@ Public Module ColorsMgr
     ''' </summary>
     Private _MeshFaceSelected As Object = New BaseSpecularMaterial() With {.Albedo = Eagle.Color.RGB.FromArgb(255, 75, 135, 165),
                                                                 .Ambient = 0.5,
-                                                                .DepthTest = 0,
+                                                                .DepthTest = DepthTestMode.Unspecified,
                                                                 .Diffuse = 0.5,
                                                                 .Emission = 0,
                                                                 .Opacity = 1,
@@ -189,7 +189,7 @@ Public Module ColorsMgr
     ''' </summary>
     Private _MeshFaceSelected2 As Object = New BaseSpecularMaterial() With {.Albedo = Eagle.Color.RGB.FromArgb(255, 165, 140, 75),
                                                                 .Ambient = 0.5,
-                                                                .DepthTest = 0,
+                                                                .DepthTest = DepthTestMode.Unspecified,
                                                                 .Diffuse = 0.5,
                                                                 .Emission = 0,
                                                                 .Opacity = 1,
