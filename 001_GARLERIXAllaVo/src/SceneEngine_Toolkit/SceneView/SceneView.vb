@@ -94,9 +94,9 @@ Namespace SceneEngine_Toolkit.SceneView
             End If
         End Sub
         Public Overridable Sub MouseDown(x As Double, y As Double, button As MouseButton_e)
-            ' Only button value 0 selects the hovered object; other buttons on a hovered object
+            ' Only the left button selects the hovered object; other buttons on a hovered object
             ' fall to the deselect branch.
-            If Scene.Hover.HasHovered AndAlso button = 0 Then
+            If Scene.Hover.HasHovered AndAlso button = MouseButton_e.LEFT Then
                 Dim hovered As SceneObject = Scene.Hover.HoveredObject
                 Scene.Selection.SelectOne(hovered)
                 SelectionAction?.Invoke(hovered)
@@ -152,11 +152,10 @@ Namespace SceneEngine_Toolkit.SceneView
             RedrawAllViews(True)
         End Sub
         Public Overridable Sub KeyDown(keyValue As Integer)
-            ' Windows key codes: 32 is Space (show cube selector), 70 is F (zoom to fit). Only
-            ' SceneViewUI acts on them.
-            If keyValue = 32 Then
+            ' Space shows the cube selector and F zooms to fit. Only SceneViewUI acts on them.
+            If keyValue = Keys.Space Then
                 TryCast(Me, SceneViewUI)?.CubeSelector(Nothing, Nothing)
-            ElseIf keyValue = 70 Then
+            ElseIf keyValue = Keys.F Then
                 TryCast(Me, SceneViewUI)?.ZoomFit(Nothing, Nothing)
             End If
         End Sub
