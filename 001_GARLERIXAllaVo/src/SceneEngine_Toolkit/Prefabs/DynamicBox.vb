@@ -841,8 +841,8 @@ Public Class DynamicBox
     ''' Handle offset from the box center is the unit vector times the dimensions, halved. For
     ''' dimensions 4, 2, 6 and unit vector (1, 0, -1), the offset is (2, 0, -3).
     ''' </summary>
-    Private Function GetReferencePoint(ByVal red As CubeReferencePoint_e) As Vect
-        Return (red.ToUnitVect.HadamardProduct(New Vect(m_Box.Length, m_Box.Width, m_Box.Height)) / 2.0)
+    Private Function GetReferencePoint(ByVal reference As CubeReferencePoint_e) As Vect
+        Return (reference.ToUnitVect.HadamardProduct(New Vect(m_Box.Length, m_Box.Width, m_Box.Height)) / 2.0)
     End Function
 
 
