@@ -479,10 +479,10 @@ Public Class DynamicBox
 
             m_Box.UpdateMesh()
 
-            ' 146 is 2 + (2 << 3) + (2 << 6), a field of 2 on every axis. For each axis, uf is 1
+            ' Center is 2 + (2 << 3) + (2 << 6), a field of 2 on every axis. For each axis, uf is 1
             ' when the anchor's field has the 2 bit (layer distance 0) and 0 otherwise (layer
             ' distance 2).
-            Dim uf As Vect = CType(1.0, Vect) - GetLayerDistance(146, fixed, False) / 2.0
+            Dim uf As Vect = CType(1.0, Vect) - GetLayerDistance(CubeReferencePoint_e.Center, fixed, False) / 2.0
             Dim offset As New Vect
             ' On each axis with no fixed layer, the center follows the drag position minus the
             ' handle's offset. If uf is set or the distance is near zero, the center stays where
