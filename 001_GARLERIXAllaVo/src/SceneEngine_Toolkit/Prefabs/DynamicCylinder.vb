@@ -180,17 +180,17 @@ Namespace SceneEngine_Toolkit.Prefabs
             ' Reverse lookup by reference, because the dictionary is keyed by role and the event
             ' only gives the manipulator. A sender that is not one of the three handles matches
             ' nothing and the drag is ignored.
-            Dim ManipulatorList = m_Strectchers.Where(Function(kp) kp.Value Is sender).Select(Function(kp) kp.Key).ToList()
+            Dim affectedReference = m_Strectchers.Where(Function(kp) kp.Value Is sender).Select(Function(kp) kp.Key).ToList()
 
             Dim Point As Vect
 
-            If ManipulatorList.Count = 1 Then
+            If affectedReference.Count = 1 Then
 
                 ' Both dimensions start from their current values, so a case that changes only one
                 ' of them leaves the other as it was.
                 Dim height As Double = Me.m_Cylinder.Height
                 Dim radius As Double = Me.m_Cylinder.Radius
-                Select Case ManipulatorList.First()
+                Select Case affectedReference.First()
                     Case CylinderReferencePoint.CenterMin
                         ' The rim offset is taken before the cylinder moves, so the rim handle can
                         ' be shifted by the same amount and the radius stays unchanged.
@@ -261,14 +261,14 @@ Namespace SceneEngine_Toolkit.Prefabs
             ' The handle is identified through the manipulator on the clicked scene object,
             ' because the click component is not stored in m_Strectchers.
             Dim Manip = sender.SceneObjectRef.GetComponent(Of ManipulatorComponent)()
-            Dim ManipulatorList = m_Strectchers.Where(Function(kp) kp.Value Is Manip).Select(Function(kp) kp.Key).ToList()
-            If ManipulatorList.Count = 1 Then
+            Dim affectedReference = m_Strectchers.Where(Function(kp) kp.Value Is Manip).Select(Function(kp) kp.Key).ToList()
+            If affectedReference.Count = 1 Then
 
                 ' Each right-click toggles the pinned state: pin if not pinned, unpin if pinned.
-                If Me.m_FixedPoints.Contains(ManipulatorList(0)) Then
-                    Me.m_FixedPoints.Remove(ManipulatorList(0))
+                If Me.m_FixedPoints.Contains(affectedReference(0)) Then
+                    Me.m_FixedPoints.Remove(affectedReference(0))
                 Else
-                    Me.m_FixedPoints.Add(ManipulatorList(0))
+                    Me.m_FixedPoints.Add(affectedReference(0))
                 End If
 
                 ' The mask is rebuilt from the list rather than toggled bitwise, so it always
