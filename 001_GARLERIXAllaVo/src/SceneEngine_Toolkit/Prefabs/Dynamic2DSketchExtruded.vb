@@ -51,11 +51,11 @@ Public Class Dynamic2DSketchExtruded
 
                 iglPlineCol.Add(iglPline)
 
-                Dim m_mesh As New TelvaBex.ELVENOMesh
-                m_mesh.CreateExtruded(iglPlineCol, -m_height, 0.1, 1)
-                m_mesh.UseGLAcceleration = True
+                Dim mesh As New TelvaBex.ELVENOMesh
+                mesh.CreateExtruded(iglPlineCol, -m_height, 0.1, 1)
+                mesh.UseGLAcceleration = True
                 ' Every update builds and assigns a new mesh, replacing the previous one.
-                Me.m_prism.GetComponent(Of CustomMeshComponent).CustomMesh = m_mesh
+                Me.m_prism.GetComponent(Of CustomMeshComponent).CustomMesh = mesh
 
             End If
 
