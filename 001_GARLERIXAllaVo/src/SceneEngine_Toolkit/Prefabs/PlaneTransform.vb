@@ -65,15 +65,15 @@ Namespace SceneEngine_Toolkit.Prefabs
                 Dim collider = CreateCollider(Of BoxCollider)
                 Dim tmpCollider As Collider = Nothing
 
-                For Each m_child In Children
-                    If (m_child.TryGetCollider(tmpCollider)) Then
+                For Each child In Children
+                    If (child.TryGetCollider(tmpCollider)) Then
                         Dim min = New Eagle.Vect(tmpCollider.BoundingBox.Xmin, tmpCollider.BoundingBox.Ymin, tmpCollider.BoundingBox.Zmin)
                         Dim max = New Eagle.Vect(tmpCollider.BoundingBox.Xmax, tmpCollider.BoundingBox.Ymax, tmpCollider.BoundingBox.Zmax)
 
                         ' Brings each child's box corners out of the child's local frame before
                         ' they are merged into this object's box.
-                        min.InverseTransformFromXForm(m_child.Transform.Sys.XFormTo, False)
-                        max.InverseTransformFromXForm(m_child.Transform.Sys.XFormTo, False)
+                        min.InverseTransformFromXForm(child.Transform.Sys.XFormTo, False)
+                        max.InverseTransformFromXForm(child.Transform.Sys.XFormTo, False)
 
                         collider.AABB = collider.AABB.Add(min)
                         collider.AABB = collider.AABB.Add(max)
