@@ -43,8 +43,6 @@ Namespace SceneEngine_Toolkit.Prefabs
             CreateComponent(Of IGLDrawComponent)().IGLDraw = CType(mesh, IGLDraw)
             m_mesh = mesh
 
-            Dim lll = CType(m_mesh, IGLDraw).getBox()
-
             If collidable Then
                 ' Ray intersection acceleration is computed only for collidable meshes.
                 mesh.ComputeRayIntersectionAcceleration()
