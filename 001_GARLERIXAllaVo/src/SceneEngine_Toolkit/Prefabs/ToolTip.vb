@@ -96,8 +96,8 @@ Namespace SceneEngine_Toolkit.Prefabs
         Public Function CreateMesh(sideNumber As Integer, sideLength As Double, truncatedLength As Double) As ELVENOMesh
             Dim Mesh As ELVENOMesh = New ELVENOMesh()
             Try
-                Dim g As EFIPLine = Nothing
-                Dim h As ELVENOArrete = Nothing
+                Dim pline As EFIPLine = Nothing
+                Dim ed As ELVENOArrete = Nothing
                 Dim AXEROT As ELVENOVecteur
                 ''''''''''''''''''''''dessine le TP avec les 2 arrete du haut'''''''''''''''''''
                 Dim radius As Double = sideLength / (2 * Math.Sin(Math.PI / sideNumber))
@@ -111,27 +111,27 @@ Namespace SceneEngine_Toolkit.Prefabs
                 Dim OppositeHalfAngle As Double = Math.Atan((truncatedLength * Math.Cos(halfAngle)) / AdjacentLen)
 
 
-                g = New EFIPLine()
-                h = New ELVENOArrete()
+                pline = New EFIPLine()
+                ed = New ELVENOArrete()
                 ' The first edge is the cut across the corner at angle 0. Later edges set only
                 ' their end point.
-                h.setDepart(HypotenuseLen * Math.Cos(-OppositeHalfAngle), HypotenuseLen * Math.Sin(-OppositeHalfAngle), 0)
-                h.setFin(HypotenuseLen * Math.Cos(OppositeHalfAngle), HypotenuseLen * Math.Sin(OppositeHalfAngle), 0)
-                g.AddLast(h)
+                ed.setDepart(HypotenuseLen * Math.Cos(-OppositeHalfAngle), HypotenuseLen * Math.Sin(-OppositeHalfAngle), 0)
+                ed.setFin(HypotenuseLen * Math.Cos(OppositeHalfAngle), HypotenuseLen * Math.Sin(OppositeHalfAngle), 0)
+                pline.AddLast(ed)
                 ' Corner i lies at angle 2 i pi/n. Each pass adds the side leading to it and then
                 ' the cut across it.
                 For i As Integer = 1 To sideNumber - 1
-                    h = New ELVENOArrete()
-                    h.setFin(HypotenuseLen * Math.Cos(2 * i * halfAngle - OppositeHalfAngle), HypotenuseLen * Math.Sin(2 * i * halfAngle - OppositeHalfAngle), 0)
-                    g.AddLast(h)
-                    h = New ELVENOArrete()
-                    h.setFin(HypotenuseLen * Math.Cos(2 * i * halfAngle + OppositeHalfAngle), HypotenuseLen * Math.Sin(2 * i * halfAngle + OppositeHalfAngle), 0)
-                    g.AddLast(h)
+                    ed = New ELVENOArrete()
+                    ed.setFin(HypotenuseLen * Math.Cos(2 * i * halfAngle - OppositeHalfAngle), HypotenuseLen * Math.Sin(2 * i * halfAngle - OppositeHalfAngle), 0)
+                    pline.AddLast(ed)
+                    ed = New ELVENOArrete()
+                    ed.setFin(HypotenuseLen * Math.Cos(2 * i * halfAngle + OppositeHalfAngle), HypotenuseLen * Math.Sin(2 * i * halfAngle + OppositeHalfAngle), 0)
+                    pline.AddLast(ed)
                 Next i
                 ' Closes the outline back at the first vertex.
-                h = New ELVENOArrete()
-                h.setFin(HypotenuseLen * Math.Cos(-OppositeHalfAngle), HypotenuseLen * Math.Sin(-OppositeHalfAngle), 0)
-                g.AddLast(h)
+                ed = New ELVENOArrete()
+                ed.setFin(HypotenuseLen * Math.Cos(-OppositeHalfAngle), HypotenuseLen * Math.Sin(-OppositeHalfAngle), 0)
+                pline.AddLast(ed)
                 'la rotation se fait dans le sens anti horaire grace a la règle de la main droite
                 AXEROT = New ELVENOVecteur()
                 AXEROT.X = 0
@@ -141,8 +141,8 @@ Namespace SceneEngine_Toolkit.Prefabs
                 ' Turning by pi/n - pi/2 centres one side straight below the origin, so the bottom
                 ' side is horizontal. A square is rotated by -45 degrees, which makes its sides
                 ' axis aligned.
-                g.Rotate(AXEROT, halfAngle - Math.PI / 2, 0)
-                Mesh.FillPLine2D(g)
+                pline.Rotate(AXEROT, halfAngle - Math.PI / 2, 0)
+                Mesh.FillPLine2D(pline)
                 Mesh.UseGLAcceleration = True
             Catch ex As Exception
             End Try
