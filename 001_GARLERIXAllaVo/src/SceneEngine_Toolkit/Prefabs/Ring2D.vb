@@ -62,9 +62,7 @@ Namespace SceneEngine_Toolkit.Prefabs
             If collidable Then
                 CreateComponent(Of SelectionComponent)()
                 Dim colli As QuadrantAnnulus2DCollider = CreateCollider(Of QuadrantAnnulus2DCollider)()
-                ' The radii 60 and 80 are written out here and equal m_annulusSmallRadius and
-                ' m_annulusBigRadius, so change them together.
-                colli.Init(60, 80)
+                colli.Init(m_annulusSmallRadius, m_annulusBigRadius)
             End If
         End Sub
 

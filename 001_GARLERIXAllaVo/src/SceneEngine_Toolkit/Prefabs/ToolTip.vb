@@ -188,7 +188,7 @@ Namespace SceneEngine_Toolkit.Prefabs
 
             If collidable Then
                 Me.CreateComponent(Of SceneEngine.SelectionComponent)()
-                Me.CreateCollider(Of Colliders.Quadrant2DCollider)().Init(50)
+                Me.CreateCollider(Of Colliders.Quadrant2DCollider)().Init(m_bodyRadius)
             End If
         End Sub ' New  
 
