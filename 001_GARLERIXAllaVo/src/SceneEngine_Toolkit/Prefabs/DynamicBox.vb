@@ -479,10 +479,10 @@ Public Class DynamicBox
 
             m_Box.UpdateMesh()
 
-            ' 146 is 2 + (2 << 3) + (2 << 6), a field of 2 on every axis. For each axis, uf is 1
+            ' Center is 2 + (2 << 3) + (2 << 6), a field of 2 on every axis. For each axis, uf is 1
             ' when the anchor's field has the 2 bit (layer distance 0) and 0 otherwise (layer
             ' distance 2).
-            Dim uf As Vect = CType(1.0, Vect) - GetLayerDistance(146, fixed, False) / 2.0
+            Dim uf As Vect = CType(1.0, Vect) - GetLayerDistance(CubeReferencePoint_e.Center, fixed, False) / 2.0
             Dim offset As New Vect
             ' On each axis with no fixed layer, the center follows the drag position minus the
             ' handle's offset. If uf is set or the distance is near zero, the center stays where
@@ -841,8 +841,8 @@ Public Class DynamicBox
     ''' Handle offset from the box center is the unit vector times the dimensions, halved. For
     ''' dimensions 4, 2, 6 and unit vector (1, 0, -1), the offset is (2, 0, -3).
     ''' </summary>
-    Private Function GetReferencePoint(ByVal red As CubeReferencePoint_e) As Vect
-        Return (red.ToUnitVect.HadamardProduct(New Vect(m_Box.Length, m_Box.Width, m_Box.Height)) / 2.0)
+    Private Function GetReferencePoint(ByVal reference As CubeReferencePoint_e) As Vect
+        Return (reference.ToUnitVect.HadamardProduct(New Vect(m_Box.Length, m_Box.Width, m_Box.Height)) / 2.0)
     End Function
 
 
